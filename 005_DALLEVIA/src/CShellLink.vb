@@ -122,7 +122,7 @@ Public Class cShellLink
     Public Sub New()
         ' The COM object is held as IShellLinkA, and the same instance is cast to IPersistFile to
         ' load and save.
-        Dim linkType As Type = Type.GetTypeFromCLSID(New Guid("00021401-0000-0000-C000-000000000046"))
+        Dim linkType As Type = Type.GetTypeFromCLSID(New System.Guid("00021401-0000-0000-C000-000000000046"))
         link = CType(Activator.CreateInstance(linkType), IShellLinkA)
     End Sub
 

@@ -187,12 +187,6 @@ errore:
     End Sub
 #End Region
 
-#Region "API DEC"
-	'API
-	Private Declare Function SHBrowseForFolder Lib "shell32.dll" Alias "SHBrowseForFolderA" (ByRef lpBrowseInfo As BROWSEINFO) As Integer
-	Private Declare Function SHGetPathFromIDList Lib "shell32.dll" Alias "SHGetPathFromIDListA" (ByVal pidl As Integer, ByVal pszPath As String) As Integer
-#End Region
-
 #Region "Gestione Pannelli"
 	''' <summary>
 	''' Shows the shell folder dialog through the ANSI API. Flag 1 limits the choice to file-system
