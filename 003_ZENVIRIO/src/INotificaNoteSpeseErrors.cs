@@ -1,4 +1,4 @@
-using ZENVIRIO.IO.Swagger.Model;
+using IO.Swagger.Model;
 using System;
 using System.Runtime.InteropServices;
 

@@ -1,0 +1,39 @@
+using System;
+using System.Collections.Generic;
+using System.Runtime.Serialization;
+using Newtonsoft.Json;
+
+namespace IO.Swagger.Model
+{
+    /// <summary>
+    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// </summary>
+    [DataContract]
+    public class ResponseRichiestaProgetti
+    {
+        [JsonConstructorAttribute]
+        public ResponseRichiestaProgetti() { }
+
+        [DataMember(Name="code", EmitDefaultValue=false)]
+        public int? Code { get; set; }
+
+        [DataMember(Name="description", EmitDefaultValue=false)]
+        public string Description { get; set; }
+
+        [DataMember(Name="info", EmitDefaultValue=false)]
+        public ResponseRichiestaProgettiInfo Info { get; set; }
+    }
+
+    /// <summary>
+    /// The info part: the success part.
+    /// </summary>
+    [DataContract]
+    public class ResponseRichiestaProgettiInfo
+    {
+        [JsonConstructorAttribute]
+        public ResponseRichiestaProgettiInfo() { }
+
+        [DataMember(Name="success", EmitDefaultValue=false)]
+        public ResponseRichiestaProgettiInfoSuccess Success { get; set; }
+    }
+}
