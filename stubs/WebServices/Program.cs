@@ -1,6 +1,7 @@
 // Stand-in for the web services that the COM libraries call (their servers are not here):
-// the login service, company registry and fiscal-link service of 001 (FiscalLink.cs) and the
-// expense-report service of 003 (NotaSpese.cs).
+// the login service, company registry and fiscal-link service of 001 (FiscalLink.cs), the
+// OAuth, contract and declaration services of 002 (IvaWS.cs) and the expense-report service of
+// 003 (NotaSpese.cs).
 // One HttpListener on 127.0.0.1 with the port from the command line; users, passwords and the
 // rest of its data come from data.json beside it (or the file given as second argument).
 using System;
@@ -78,6 +79,7 @@ namespace WebServices
             int status;
             if (FiscalLink(req, ref reply, out status)) return status;
             if (NotaSpese(req, ref reply, out status)) return status;
+            if (IvaWS(req, ref reply, out status)) return status;
             reply = new { code = "404", message = "unknown path " + req.Path };
             return 404;
         }

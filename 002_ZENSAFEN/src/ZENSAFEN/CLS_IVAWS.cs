@@ -12,12 +12,8 @@ namespace ZENSAFEN
     using System.Security.Cryptography.X509Certificates;
     using System.Text;
     using System.Xml;
-    using TeamSystem.Alyante.Security.AuthDecoder;
     using ICSharpCode.SharpZipLib.Zip;
     using ICSharpCode.SharpZipLib.Core;
-    using TeamSystem.Commons.Security.Cryptography;
-    using TeamSystem.Commons.Security.Cryptography.CryptoParameters;
-    using TeamSystem.Commons;
     [ClassInterface(ClassInterfaceType.None)]
     [ComSourceInterfaces(typeof(_ICLS_IVAWS))]
     [Guid("71b1d7f9-b14c-4c66-b180-3dd2fd07b354")]
@@ -112,6 +108,25 @@ namespace ZENSAFEN
             var valueBytes = System.Convert.FromBase64String(text);
             return Encoding.UTF8.GetString(valueBytes);
         }
+
+        /// <summary>
+        /// The Base64 text of the file, one byte per character.
+        /// </summary>
+        public byte[] base64Bynary(byte[] file)
+        {
+            return Encoding.ASCII.GetBytes(Convert.ToBase64String(file));
+        }
+
+        /// <summary>
+        /// SHA-256 of the text's ASCII bytes, as lowercase hex with no separators.
+        /// </summary>
+        public string getHashSha256(string text)
+        {
+            using (SHA256 sha = SHA256.Create())
+            {
+                return string.Concat(sha.ComputeHash(Encoding.ASCII.GetBytes(text)).Select(b => b.ToString("x2")));
+            }
+        }
     }
 }
 namespace ZENSAFEN
@@ -138,6 +153,29 @@ namespace ZENSAFEN
     public interface _CheckContractResponseDTO
     {
         string status { get; set; }
+    }
+
+    [ComVisible(true)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface _LoginRequestDTO
+    {
+        string versioneservizio { get; set; }
+        string aziendaId { get; set; }
+        string idCorrelation { get; set; }
+        string idRequest { get; set; }
+        string agyoId { get; set; }
+        bool flagContratto { get; set; }
+    }
+
+    [ComVisible(true)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface _LoginResponseDTO
+    {
+        string accessToken { get; set; }
+        string refreshToken { get; set; }
+        string token { get; set; }
+        string agyoId { get; set; }
+        bool attivazioneServizio { get; set; }
     }
 
     /// <summary>
@@ -189,8 +227,7 @@ namespace ZENSAFEN
     /// Fixed GUIDs keep the COM identity of these DTOs stable across builds.
     /// </summary>
     [Guid("C964B010-168E-4223-876F-C449B165F85D")]
-    [ClassInterface(ClassInterfaceType.AutoDual)]
-    public class LoginRequestDTO
+    public partial class LoginRequestDTO
     {
         public string m_codicefiscale { get; set; }
         public string m_client_id { get; set; }
@@ -203,8 +240,7 @@ namespace ZENSAFEN
     }
 
     [Guid("84A1B974-C34E-44B9-A476-9CF00B67F864")]
-    [ClassInterface(ClassInterfaceType.AutoDual)]
-    public class LoginResponseDTO
+    public partial class LoginResponseDTO
     {
         public string token_type { get; set; }
         public string access_token { get; set; }

@@ -9,12 +9,8 @@ namespace ZENSAFEN
     using System.Security.Cryptography.X509Certificates;
     using System.Xml;
     using System.Xml.Serialization;
-    using TeamSystem.Alyante.Security.AuthDecoder;
     using ICSharpCode.SharpZipLib.Zip;
     using ICSharpCode.SharpZipLib.Core;
-    using TeamSystem.Commons.Security.Cryptography;
-    using TeamSystem.Commons.Security.Cryptography.CryptoParameters;
-    using TeamSystem.Commons;
     public partial class CLS_IVAWS : _ICLS_IVAWS
     {
 

@@ -7,7 +7,6 @@ namespace ZENSAFEN
     using System.IO.Compression;
     using System.Net;
 
-    using TeamSystem.Alyante.Security.AuthDecoder;
 
 
 

@@ -8,12 +8,8 @@ namespace ZENSAFEN
     using System.Net;
     using System.Security.Cryptography;
     using System.Security.Cryptography.X509Certificates;
-    using TeamSystem.Alyante.Security.AuthDecoder;
     using ICSharpCode.SharpZipLib.Zip;
     using ICSharpCode.SharpZipLib.Core;
-    using TeamSystem.Commons.Security.Cryptography;
-    using TeamSystem.Commons.Security.Cryptography.CryptoParameters;
-    using TeamSystem.Commons;
     /// <summary>
     /// Classe di Management per CheckContract
     /// </summary>

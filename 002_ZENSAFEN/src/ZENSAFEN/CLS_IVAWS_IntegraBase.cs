@@ -5,7 +5,6 @@ namespace ZENSAFEN
     using System;
     using System.IO.Compression;
 
-    using TeamSystem.Alyante.Security.AuthDecoder;
 
     /// <summary>
     /// Placeholder sample bodies for the session calls; nothing here reads them.
@@ -42,108 +41,68 @@ namespace ZENSAFEN
     }
 
     /// <summary>
-    /// JSON bodies for the declaration session calls: init, kill, status and close.
+    /// Reply of WebKill; the other session DTOs stand in their own files.
     /// </summary>
-    public class WebInitRequestDTO
-    {
-        public string IDDich { get; set; }
-        public string Track { get; set; }
-        public string DichType { set; get; }
-        public string DichInfo { set; get; }
-        public string Token { set; get; }
-        public string TrackParam { set; get; }
-        public string TrackType { set; get; }
-        public string Blob { set; get; }
-        public string IDSystem { set; get; }
-        public string IDSimulation { set; get; }
-        public string TokenAuth { set; get; }
-        public string ExtraParams { set; get; }
-    }
-    public class WebInitResponseDTO
-    {
-        public string WebUrl { set; get; }
-        public string WebKill { set; get; }
-        public string DtSave { set; get; }
-        public string Expires { set; get; }
-        public string IDDich { set; get; }
-        public Object Dialog { set; get; }
-        public string SHA { set; get; }
-        /// <summary>
-        /// ServiceState is an int here but a string in WebCloseResponseDTO, so JSON values must
-        /// match each type.
-        /// </summary>
-        public int ServiceState { set; get; }
-        public string ServiceError { set; get; }
-        public string State { set; get; }
-        public string UsrSave { set; get; }
-        public string Version { set; get; }
-        public string VersionService { set; get; }
-    }
-    public class WebKillRequestDTO
-    {
-        public string IDDich { set; get; }
-        public string DichType { set; get; }
-        public string SHA { set; get; }
-        public string IDSystem { set; get; }
-        public string TokenAuth { set; get; }
-    }
-    public class WebKillResponseDTO
+    [System.Runtime.InteropServices.ComVisible(true)]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    public class WebKillResponseDTO : _WebKillResponseDTO
     {
         public string ServiceError { set; get; }
         public int ServiceState { set; get; }
-    }
-    public class WebGetStatusRequestDTO
-    {
-        public string IDDich { get; set; }
-        public string SHA { get; set; }
-        public string IDSystem { get; set; }
-        public string TokenAuth { get; set; }
-    }
-    public class WebGetStatusResponseDTO
-    {
-        public Object Dialog { set; get; }
-        public string DtSave { set; get; }
-        public string ServiceError { set; get; }
-        public int ServiceState { set; get; }
-        public string State { set; get; }
-        public string UsrSave { set; get; }
-        public string Mail { set; get; }
-        public string Url { set; get; }
     }
 
-    public class WebCloseRequestDTO
+    /// <summary>
+    /// Le chiamate della sessione di dichiarazione: init, kill, status e close.
+    /// </summary>
+    public partial class CLS_IVAWS : _ICLS_IVAWS
     {
-        public string IDDich { set; get; }
-        public string PrintMode { set; get; }
-        public string TeleMode { set; get; }
-        public string NotDelete { set; get; }
-        public string SHA { set; get; }
-        public string DataOutList { set; get; }
-        public string DataOutFormat { set; get; }
-        public string DataOutMode { set; get; }
-        public string IDSystem { set; get; }
-        public string IDSimulation { set; get; }
-        public string TokenAuth { set; get; }
-    }
-    public class WebCloseResponseDTO
-    {
-        public string Blob { set; get; }
-        public string DataOut { set; get; }
-        public string DtSave { set; get; }
-        public string Pdf { set; get; }
-        public string Response { set; get; }
-        public string ResponseHTML { set; get; }
-        public string ServiceError { set; get; }
+        public void WebInit(ref WebInitRequestDTO ReqObj, ref WebInitResponseDTO RespObj)
+        {
+            CallIvaWS("WebInit", ReqObj, ref RespObj);
+        }
+
+        public void WebKill(ref WebKillRequestDTO ReqObj, ref WebKillResponseDTO RespObj)
+        {
+            CallIvaWS("WebKill", ReqObj, ref RespObj);
+        }
+
+        public void WebGetStatus(ref WebGetStatusRequestDTO ReqObj, ref WebGetStatusResponseDTO RespObj)
+        {
+            CallIvaWS("WebGetStatus", ReqObj, ref RespObj);
+        }
+
+        public void WebClose(ref WebCloseRequestDTO ReqObj, ref WebCloseResponseDTO RespObj)
+        {
+            CallIvaWS("WebClose", ReqObj, ref RespObj);
+        }
+
         /// <summary>
-        /// A string, unlike the int ServiceState of the other responses.
+        /// POST of the request as JSON to Endpoint_IvaWS, with the call's name as route (as in
+        /// CheckContract); the reply replaces RespObj. With WriteRequest or WriteResponse set, a
+        /// copy in XML is saved under PathRequest or PathResponse.
         /// </summary>
-        public string ServiceState { set; get; }
-        public string SheetList { set; get; }
-        public string State { set; get; }
-        public string Tele { set; get; }
-        public string UsrSave { set; get; }
-        public string Version { set; get; }
-        public string VersionService { set; get; }
+        private void CallIvaWS<TReq, TResp>(string route, TReq ReqObj, ref TResp RespObj)
+        {
+            string stamp = DateTime.Now.ToString("yyyyMMddHHmmssfff");
+            if (WriteRequest)
+                saveRequestAndResponse(ConvertStringToXMLDocument(ConvertObjectToXML(ReqObj, "")), PathRequest, route + "_" + stamp + "_Request.xml");
+
+            RestClient client = new RestClient(this.Endpoint_IvaWS);
+            var request = new RestRequest(Method.POST)
+            {
+                RequestFormat = DataFormat.Json
+            };
+            request.AddHeader("state", "Integrazione");
+            request.AddHeader("route", route);
+            request.AddHeader("Cache-Control", "no-cache");
+            request.AddJsonBody(ReqObj);
+
+            IRestResponse response = client.Execute(request);
+            RespObj = JsonConvert.DeserializeObject<TResp>(response.Content);
+
+            if (WriteResponse)
+                saveRequestAndResponse(ConvertStringToXMLDocument(ConvertObjectToXML(RespObj, "")), PathResponse, route + "_" + stamp + "_Response.xml");
+        }
     }
 
 }

@@ -8,7 +8,7 @@ namespace ZENSAFEN
     /// </summary>
     [System.Runtime.InteropServices.ComVisible(true)]
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class LoginRequestDTO : _LoginRequestDTO
+    public partial class LoginRequestDTO : _LoginRequestDTO
     {
         #region Classi membro
 

@@ -9,7 +9,7 @@ namespace ZENSAFEN
     /// </summary>
     [System.Runtime.InteropServices.ComVisible(true)]
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class LoginResponseDTO : _LoginResponseDTO
+    public partial class LoginResponseDTO : _LoginResponseDTO
     {
         #region Classi membro
         #endregion

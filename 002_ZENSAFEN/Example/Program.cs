@@ -1,0 +1,56 @@
+// Plays the COM host's part for CLS_IVAWS: builds ConfigXML with a TokenAuth node pointing at
+// the services under baseUrl, calls SetTokenAuth and Login, then the call named:
+//   ZENSAFEN.Example.exe baseUrl client_id client_secret checkcontract key
+//   ... webinit IDDich DichType DichInfo | webgetstatus IDDich | webclose IDDich | webkill IDDich
+using System;
+using System.Linq;
+using Newtonsoft.Json;
+using ZENSAFEN;
+
+class Program
+{
+    static void Print(string call, object reply)
+    {
+        Console.WriteLine(call + ": " + (reply == null ? "null" : string.Join(" ", reply.GetType().GetProperties().Select(p =>
+            p.Name + "=" + JsonConvert.SerializeObject(p.GetValue(reply, null))))));
+    }
+
+    static int Main(string[] a)
+    {
+        if (a.Length < 5) { Console.WriteLine("usage: baseUrl client_id client_secret checkcontract|webinit|webgetstatus|webclose|webkill args..."); return 2; }
+        string b = a[0].TrimEnd('/');
+        var ws = new CLS_IVAWS
+        {
+            ConfigXML = "<config><param id=\"TokenAuth\" Username=\"" + a[1] + "\" Password=\"" + a[2] + "\" Endpoint_login=\"" + b + "/ivaws/oauth/token\"" +
+                " Endpoint_regV3=\"" + b + "\" Endpoint_accesstoken=\"" + b + "/ivaws/oauth/token\" Endpoint_IvaWS=\"" + b + "/ivaws\"" +
+                " Endpoint_CheckContract=\"" + b + "/ivaws/checkcontract\" Endpoint_VerificaAttivazione=\"" + b + "\" Endpoint_AttivazioneServizio=\"" + b + "\">1</param></config>"
+        };
+        ws.SetTokenAuth();
+        var loginReq = new LoginRequestDTO();
+        var login = new LoginResponseDTO();
+        string error = "";
+        ws.Login(ref loginReq, ref login, ref error);
+        Console.WriteLine("login: error='{0}' token_type={1} access_token={2} expires_in={3}", error, login.token_type, login.access_token, login.expires_in);
+        if (error != null && error != "") return 1;
+
+        string id = a[4], sha = ws.getHashSha256(id);
+        switch (a[3])
+        {
+            case "checkcontract":
+                { var req = new CheckContractRequestDTO { key = a[4] }; var resp = new CheckContractResponseDTO { status = "non verificato" }; ws.CheckContract(ref req, ref resp); Print("checkcontract", resp); break; }
+            case "webinit":
+                {
+                    var req = new WebInitRequestDTO { IDDich = id, DichType = a.ElementAtOrDefault(5), DichInfo = a.ElementAtOrDefault(6), IDSystem = "web", TokenAuth = login.access_token };
+                    var resp = new WebInitResponseDTO(); ws.WebInit(ref req, ref resp); Print("webinit", resp); break;
+                }
+            case "webgetstatus":
+                { var req = new WebGetStatusRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebGetStatusResponseDTO(); ws.WebGetStatus(ref req, ref resp); Print("webgetstatus", resp); break; }
+            case "webclose":
+                { var req = new WebCloseRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebCloseResponseDTO(); ws.WebClose(ref req, ref resp); Print("webclose", resp); break; }
+            case "webkill":
+                { var req = new WebKillRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebKillResponseDTO(); ws.WebKill(ref req, ref resp); Print("webkill", resp); break; }
+            default: Console.WriteLine("unknown call " + a[3]); return 2;
+        }
+        return 0;
+    }
+}
