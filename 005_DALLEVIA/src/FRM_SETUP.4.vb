@@ -270,6 +270,7 @@ Err:
     End Sub
 
     Private Sub SetLbl_Commento(ByVal Testo As String)
+        Lbl_Commento.Text = Testo
     End Sub
 
     Public Function CaricaProcessi() As Integer

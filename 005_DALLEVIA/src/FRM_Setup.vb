@@ -14,6 +14,7 @@ Partial Friend Class FRM_SETUP
     Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents Banner As System.Windows.Forms.PictureBox
+    Friend WithEvents Lbl_Commento As System.Windows.Forms.Label
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
 

@@ -92,6 +92,7 @@ Partial Class FRM_SETUP
 		Me.picSistema = New System.Windows.Forms.PictureBox()
 		Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
 		Me.Banner = New System.Windows.Forms.PictureBox()
+		Me.Lbl_Commento = New System.Windows.Forms.Label()
 		Me._Fme_5.SuspendLayout()
 		Me.Fme_Pulsantiera.SuspendLayout()
 		Me._Fme_2.SuspendLayout()
@@ -1203,6 +1204,14 @@ Partial Class FRM_SETUP
 		Me.Banner.Size = New System.Drawing.Size(443, 88)
 		Me.Banner.TabIndex = 130
 		Me.Banner.TabStop = False
+		Me.Banner.Controls.Add(Me.Lbl_Commento)
+		'
+		'Lbl_Commento
+		'
+		Me.Lbl_Commento.BackColor = System.Drawing.Color.Transparent
+		Me.Lbl_Commento.Location = New System.Drawing.Point(12, 52)
+		Me.Lbl_Commento.Name = "Lbl_Commento"
+		Me.Lbl_Commento.Size = New System.Drawing.Size(420, 34)
 		'
 		'FRM_SETUP
 		'

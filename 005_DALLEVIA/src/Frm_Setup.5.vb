@@ -59,7 +59,7 @@ Partial Class FRM_SETUP
         Dim NomeDirInstallazione As String
         Dim Path_directories() As String
         PosUltimoSlash = InStrRev(Txt_DirLocale.Text, "\")
-        SecondoUltimoSlash = InStrRev(Txt_DirLocale.Text, "\", Len(Txt_DirLocale.Text) - PosUltimoSlash)
+        SecondoUltimoSlash = InStrRev(Txt_DirLocale.Text, "\", PosUltimoSlash - 1)
         NomeDirInstallazione = Microsoft.VisualBasic.Right(Txt_DirLocale.Text, Len(Txt_DirLocale.Text) - SecondoUltimoSlash)
         Path_directories = Split(NomeDirInstallazione, "\")
         ' True only when the extracted tail equals this string ignoring case; any runtime error

@@ -636,7 +636,7 @@ ErrHandler:
             Workout = Mid(Path, Len(MarkPath) + 1)
             MarkPath += GetFirstDir(Workout)
             If Not Directory.Exists(MarkPath) Then
-                CreatePath = New System.IO.DirectoryInfo(MarkPath)
+                CreatePath = Directory.CreateDirectory(MarkPath)
             Else
                 CreatePath = New System.IO.DirectoryInfo(MarkPath)
             End If

@@ -1,8 +1,9 @@
 /*
  * Stand-in for the Windows shell32 folder dialog that the upgrade wizard (005) declares
  * (SHBrowseForFolderA, SHGetPathFromIDListA), built as libshell32.so: the folder chooser is
- * Debian's zenity, titled with BROWSEINFO's lpszTitle; the item list it answers is an index into
- * the paths chosen so far, and Cancel answers 0.
+ * Debian's zenity, opened on the working folder and titled with BROWSEINFO's lpszTitle; the
+ * item list it answers is an index into the paths chosen so far, and Cancel answers 0. The path
+ * comes back with backslashes, as Windows gives it (MONO_IOMAP=all lets the program use it).
  */
 #include <stdint.h>
 #include <stdio.h>
@@ -25,7 +26,7 @@ int32_t SHBrowseForFolderA(BROWSEINFO *bi)
     const char *title = bi && bi->lpszTitle ? bi->lpszTitle : "";
     /* the title goes to zenity through the environment, so no quoting is needed */
     setenv("SHELL32_STUB_TITLE", title, 1);
-    snprintf(cmd, sizeof cmd, "zenity --file-selection --directory --title=\"$SHELL32_STUB_TITLE\" 2>/dev/null");
+    snprintf(cmd, sizeof cmd, "zenity --file-selection --directory --filename=\"$PWD/\" --title=\"$SHELL32_STUB_TITLE\" 2>/dev/null");
     FILE *p = popen(cmd, "r");
     if (!p) return 0;
     int got = fgets(path, sizeof path, p) != NULL;
@@ -40,5 +41,6 @@ int32_t SHGetPathFromIDListA(int32_t pidl, char *buffer)
 {
     if (pidl < 1 || pidl > npaths || !buffer) return 0;
     strcpy(buffer, paths[pidl - 1]);
+    for (char *c = buffer; *c; c++) if (*c == '/') *c = '\\';
     return 1;
 }
