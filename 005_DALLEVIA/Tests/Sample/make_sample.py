@@ -9,13 +9,16 @@ TARGET/media        the media: a copy of the wizard's program folder (PROGRAM_FO
 TARGET/installazione/SolraDex Software/Gamma Enterprise
                     an installation at version 07.01.00.0045, build 0000000100, fiscal version 5
 TARGET/windows      a folder for windir (Fonts, Crystal); TARGET/temp for TEMP
+TARGET/sqldata      the databases of the SQL Server stand-in: GAMMA (version 07.01.00), NOVER (no
+                    version row), ALTRO (not one of the program's); the media hold Script/ with
+                    a module folder and a group folder, and LANDATIA.INI for the connection panel
 
 Then, from TARGET/media (the working folder holds CHECKSETUP and VERSIONEUPGRADE):
   MONO_IOMAP=all windir=TARGET/windows TEMP=TARGET/temp mono DALLEVIA.exe
 and choose the installation folder, written with backslashes as on Windows:
   \tmp\sample\installazione\SolraDex Software\Gamma Enterprise   (for TARGET=/tmp/sample)
 """
-import os, shutil, sys, time, zipfile
+import os, shutil, sqlite3, sys, time, zipfile
 
 prog, target = sys.argv[1], sys.argv[2]
 media = os.path.join(target, "media")
@@ -69,6 +72,21 @@ os.symlink("FRAMEWORK", os.path.join(inst, "Framework"))
 os.symlink("EXE", os.path.join(inst, "FRAMEWORK", "exe"))
 os.symlink("landatia.ini", os.path.join(inst, "FRAMEWORK", "EXE", "Landatia.ini"))
 os.makedirs(os.path.join(target, "windows", "Fonts"), exist_ok=True)
+write(os.path.join(media, "LANDATIA.INI"), "[Connessione]\r\nOwner=sa\r\nOwnerPwd=Segreta.1\r\nServer=127.0.0.1,14330\r\n")
+write(os.path.join(media, "Script", "FRAMEWORK", "001_impostazioni.sql"),
+      "PRINT 'Aggiornamento impostazioni'\r\nUPDATE FW95_SETTINGS SET FW95_VALORE = '07.02.00' WHERE FW95_CODICE = 'Versione'\r\nGO\r\n")
+write(os.path.join(media, "Script", "R0702", "CONT", "010_cont.sql"),
+      "CREATE TABLE CONT01 (CONT01_ID int, CONT01_DESCR varchar(50))\r\nGO\r\nINSERT INTO CONT01 VALUES (1, 'Cassa');\r\nINSERT INTO CONT01 VALUES (2, 'Banca')\r\nGO\r\n")
+os.makedirs(os.path.join(target, "sqldata"), exist_ok=True)
+for name, tms, version in (("GAMMA", True, "07.01.00"), ("NOVER", True, None), ("ALTRO", False, None)):
+    db = sqlite3.connect(os.path.join(target, "sqldata", name + ".db"))
+    if tms:
+        db.execute("CREATE TABLE FW14_OBJSCRIPT (FW14_NOME varchar(50))")
+        db.execute("CREATE TABLE FW95_SETTINGS (FW95_CODICE varchar(20), FW95_VALORE varchar(20))")
+    if version:
+        db.execute("INSERT INTO FW95_SETTINGS VALUES ('Versione', ?)", (version,))
+    db.commit()
+    db.close()
 os.makedirs(os.path.join(target, "temp"), exist_ok=True)
 print(media)
 print(inst)
