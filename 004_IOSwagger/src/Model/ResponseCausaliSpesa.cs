@@ -6,21 +6,12 @@ using Newtonsoft.Json;
 namespace IO.Swagger.Model
 {
     /// <summary>
-    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// Reply of richiestaCausaliSpesa.
     /// </summary>
     [DataContract]
-    public class ResponseCausaliSpesa
+    public class ResponseCausaliSpesa : ResponseEnvelope<InfoCausaliSpesa>
     {
         [JsonConstructorAttribute]
         public ResponseCausaliSpesa() { }
-
-        [DataMember(Name="code", EmitDefaultValue=false)]
-        public int? Code { get; set; }
-
-        [DataMember(Name="description", EmitDefaultValue=false)]
-        public string Description { get; set; }
-
-        [DataMember(Name="info", EmitDefaultValue=false)]
-        public InfoCausaliSpesa Info { get; set; }
     }
 }

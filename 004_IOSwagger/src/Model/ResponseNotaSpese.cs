@@ -6,35 +6,13 @@ using Newtonsoft.Json;
 namespace IO.Swagger.Model
 {
     /// <summary>
-    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// Reply of richiestaNotaSpese.
     /// </summary>
     [DataContract]
-    public class ResponseNotaSpese
+    public class ResponseNotaSpese : ResponseEnvelope<ResponseInfo<ResponseNotaSpeseInfoSuccess>>
     {
         [JsonConstructorAttribute]
         public ResponseNotaSpese() { }
-
-        [DataMember(Name="code", EmitDefaultValue=false)]
-        public int? Code { get; set; }
-
-        [DataMember(Name="description", EmitDefaultValue=false)]
-        public string Description { get; set; }
-
-        [DataMember(Name="info", EmitDefaultValue=false)]
-        public ResponseNotaSpeseInfo Info { get; set; }
-    }
-
-    /// <summary>
-    /// The info part: the success part.
-    /// </summary>
-    [DataContract]
-    public class ResponseNotaSpeseInfo
-    {
-        [JsonConstructorAttribute]
-        public ResponseNotaSpeseInfo() { }
-
-        [DataMember(Name="success", EmitDefaultValue=false)]
-        public ResponseNotaSpeseInfoSuccess Success { get; set; }
     }
 
     /// <summary>

@@ -6,22 +6,13 @@ using Newtonsoft.Json;
 namespace IO.Swagger.Model
 {
     /// <summary>
-    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// Reply of notificaNotaSpese.
     /// </summary>
     [DataContract]
-    public class ResponseNotificaNotaSpese
+    public class ResponseNotificaNotaSpese : ResponseEnvelope<ResponseNotificaNotaSpeseInfo>
     {
         [JsonConstructorAttribute]
         public ResponseNotificaNotaSpese() { }
-
-        [DataMember(Name="code", EmitDefaultValue=false)]
-        public int? Code { get; set; }
-
-        [DataMember(Name="description", EmitDefaultValue=false)]
-        public string Description { get; set; }
-
-        [DataMember(Name="info", EmitDefaultValue=false)]
-        public ResponseNotificaNotaSpeseInfo Info { get; set; }
     }
 
     /// <summary>

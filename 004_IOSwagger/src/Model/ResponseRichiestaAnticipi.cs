@@ -6,35 +6,13 @@ using Newtonsoft.Json;
 namespace IO.Swagger.Model
 {
     /// <summary>
-    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// Reply of richiestaAnticipi.
     /// </summary>
     [DataContract]
-    public class ResponseRichiestaAnticipi
+    public class ResponseRichiestaAnticipi : ResponseEnvelope<ResponseInfo<ResponseRichiestaAnticipiInfoSuccess>>
     {
         [JsonConstructorAttribute]
         public ResponseRichiestaAnticipi() { }
-
-        [DataMember(Name="code", EmitDefaultValue=false)]
-        public int? Code { get; set; }
-
-        [DataMember(Name="description", EmitDefaultValue=false)]
-        public string Description { get; set; }
-
-        [DataMember(Name="info", EmitDefaultValue=false)]
-        public ResponseRichiestaAnticipiInfo Info { get; set; }
-    }
-
-    /// <summary>
-    /// The info part: the success part.
-    /// </summary>
-    [DataContract]
-    public class ResponseRichiestaAnticipiInfo
-    {
-        [JsonConstructorAttribute]
-        public ResponseRichiestaAnticipiInfo() { }
-
-        [DataMember(Name="success", EmitDefaultValue=false)]
-        public ResponseRichiestaAnticipiInfoSuccess Success { get; set; }
     }
 
     /// <summary>

@@ -6,34 +6,12 @@ using Newtonsoft.Json;
 namespace IO.Swagger.Model
 {
     /// <summary>
-    /// Reply envelope: code (200 or an error code), description and the info part.
+    /// Reply of richiestaProgetti.
     /// </summary>
     [DataContract]
-    public class ResponseRichiestaProgetti
+    public class ResponseRichiestaProgetti : ResponseEnvelope<ResponseInfo<ResponseRichiestaProgettiInfoSuccess>>
     {
         [JsonConstructorAttribute]
         public ResponseRichiestaProgetti() { }
-
-        [DataMember(Name="code", EmitDefaultValue=false)]
-        public int? Code { get; set; }
-
-        [DataMember(Name="description", EmitDefaultValue=false)]
-        public string Description { get; set; }
-
-        [DataMember(Name="info", EmitDefaultValue=false)]
-        public ResponseRichiestaProgettiInfo Info { get; set; }
-    }
-
-    /// <summary>
-    /// The info part: the success part.
-    /// </summary>
-    [DataContract]
-    public class ResponseRichiestaProgettiInfo
-    {
-        [JsonConstructorAttribute]
-        public ResponseRichiestaProgettiInfo() { }
-
-        [DataMember(Name="success", EmitDefaultValue=false)]
-        public ResponseRichiestaProgettiInfoSuccess Success { get; set; }
     }
 }
