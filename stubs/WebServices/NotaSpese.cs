@@ -33,7 +33,7 @@ namespace WebServices
                 }
                 string token = NewId();
                 nsTokens.Add(token);
-                reply = new { login_id = (string)body["username"], token = token };
+                reply = new { code = 200, description = "OK", login_id = (string)body["username"], token = token };
                 return true;
             }
             if (req.Path == "/admin/getVer") { reply = new object[0]; return true; }
@@ -47,7 +47,7 @@ namespace WebServices
             if (req.Path == "/admin/getDataUsers")
             {
                 var c = ns["companies"].FirstOrDefault(x => (int)x["cod_company"] == (int)body["cod_company"]);
-                reply = new { id_company = c == null ? 0 : (int)c["id_company"] };
+                reply = new { code = 200, description = c == null ? "Azienda non trovata" : "OK", id_company = c == null ? 0 : (int)c["id_company"] };
                 return true;
             }
             var company = ns["companies"].FirstOrDefault(x => (int)x["id_company"] == (int?)body["id_company"]);

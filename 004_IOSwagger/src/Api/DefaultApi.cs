@@ -54,7 +54,7 @@ namespace IO.Swagger.Api
         public int AdminGetDataUsers (string xTSToken, int codCompany)
         {
             var body = new Dictionary<string, int> { { "cod_company", codCompany } };
-            return Call<Dictionary<string, int>>("AdminGetDataUsers", "/admin/getDataUsers", xTSToken, body).Data["id_company"];
+            return Convert.ToInt32(Call<Dictionary<string, object>>("AdminGetDataUsers", "/admin/getDataUsers", xTSToken, body).Data["id_company"]);
         }
 
         public AuthToken AdminAuthLoginPost (PolyedroUser body)
