@@ -189,7 +189,7 @@ class Program
         // CurCmd 0xC1 (SELECT) after rows, so that only the other statements count as rows affected.
         static byte[] Done(ushort status, long rows, byte curCmd = 0) => Concat(new byte[] { 0xFD }, BitConverter.GetBytes(status), new byte[] { curCmd, 0 }, BitConverter.GetBytes(rows));
 
-        static byte[] Rows(List<string> names, List<string[]> rows)
+        static byte[] Rows(List<string> names, List<string[]> rows, ushort doneStatus = 0x0010)
         {
             var o = new MemoryStream();
             o.WriteByte(0x81);
@@ -206,7 +206,7 @@ class Program
                 foreach (var v in row)
                     o.Write(v == null ? new byte[] { 0xFF, 0xFF } : Concat(BitConverter.GetBytes((ushort)(v.Length * 2)), Encoding.Unicode.GetBytes(v)));
             }
-            o.Write(Done(0x0010, rows.Count, 0xC1));
+            o.Write(Done(doneStatus, rows.Count, 0xC1));
             return o.ToArray();
         }
 
@@ -235,9 +235,7 @@ class Program
                     var rows = new List<string[]>();
                     while (reader.Read())
                         rows.Add(Enumerable.Range(0, reader.FieldCount).Select(i => reader.IsDBNull(i) ? null : Convert.ToString(reader.GetValue(i), System.Globalization.CultureInfo.InvariantCulture)).ToArray());
-                    var r = Rows(names, rows);
-                    r[^12] = 0x11;     // DONE_MORE | DONE_COUNT: more results follow
-                    o.Write(r);
+                    o.Write(Rows(names, rows, 0x0011));     // DONE_MORE | DONE_COUNT: the final DONE follows
                 } while (reader.NextResult());
                 reader.Close();
                 o.Write(Done(reader.RecordsAffected >= 0 ? (ushort)0x0010 : (ushort)0, Math.Max(reader.RecordsAffected, 0)));

@@ -21,7 +21,13 @@ namespace WebServices
                 return string.Concat(sha.ComputeHash(Encoding.ASCII.GetBytes(text)).Select(b => b.ToString("x2")));
         }
 
-        private static object FlError(string code, string message) { return new { code = code, message = message }; }
+        /// <summary>An error status with the body Error.cs reads (code, message).</summary>
+        private static bool Fail(int code, string message, ref object reply, out int status)
+        {
+            status = code;
+            reply = new { code = code.ToString(), message = message };
+            return true;
+        }
 
         private bool FiscalLink(Request req, ref object reply, out int status)
         {
@@ -41,9 +47,7 @@ namespace WebServices
                     var user = data["fiscalLink"]["users"].FirstOrDefault(u => (string)u["id"] == id);
                     if (user == null || !nonces.TryGetValue(id, out n) ||
                         (string)body["digest"] != Sha256(Sha256(id.ToLower() + ((string)user["password"]).ToLower()) + n))
-                    {
-                        status = 401; reply = FlError("401", "invalid credentials"); return true;
-                    }
+                        return Fail(401, "invalid credentials", ref reply, out status);
                     nonces.Remove(id);
                     string v2 = NewId();
                     tokensV2[v2] = id;
@@ -52,31 +56,23 @@ namespace WebServices
                 case "/v3/tokens":
                     string owner;
                     if (!tokensV2.TryGetValue((string)req.Json["securityToken"] ?? "", out owner))
-                    {
-                        status = 401; reply = FlError("401", "invalid token"); return true;
-                    }
+                        return Fail(401, "invalid token", ref reply, out status);
                     string v3 = NewId();
                     tokensV3[v3] = owner;
                     reply = new { accessToken = v3, refreshToken = NewId(), tokenType = req.Query("type") };
                     return true;
                 case "/v3/items":
                     if (!tokensV3.ContainsKey((req.Header("Authorization") ?? "").Replace("Bearer ", "")))
-                    {
-                        status = 401; reply = FlError("401", "invalid token"); return true;
-                    }
+                        return Fail(401, "invalid token", ref reply, out status);
                     var found = data["fiscalLink"]["companies"].Where(c => (string)c["taxId"] == req.Query("identifier.taxId")).ToList();
                     reply = new { totalItems = found.Count, items = found.Select(c => new { item = new { @base = new { id = (string)c["id"] } } }) };
                     return true;
                 case "/flussoCompletoAdempimenti":
                     body = req.Json;
                     if (!tokensV3.ContainsKey((string)body["securityToken"] ?? ""))
-                    {
-                        status = 401; reply = FlError("401", "invalid token"); return true;
-                    }
+                        return Fail(401, "invalid token", ref reply, out status);
                     if (string.IsNullOrEmpty((string)body["base64FileContent"]))
-                    {
-                        status = 400; reply = FlError("400", "file content missing"); return true;
-                    }
+                        return Fail(400, "file content missing", ref reply, out status);
                     string hubId = NewId();
                     body["hubId"] = hubId;
                     body["sdiId"] = (uploads.Count + 1).ToString("D10");
@@ -88,13 +84,9 @@ namespace WebServices
                     body = req.Json;
                     JObject up;
                     if (!tokensV3.ContainsKey((string)body["securityToken"] ?? ""))
-                    {
-                        status = 401; reply = FlError("401", "invalid token"); return true;
-                    }
+                        return Fail(401, "invalid token", ref reply, out status);
                     if (!uploads.TryGetValue((string)body["hubId"] ?? "", out up))
-                    {
-                        status = 404; reply = FlError("404", "hubId not found"); return true;
-                    }
+                        return Fail(404, "hubId not found", ref reply, out status);
                     var when = (DateTime)up["uploaded"];
                     reply = new
                     {
