@@ -1,6 +1,9 @@
 using System;
 using System.IO;
+using System.Net;
+using System.Net.Sockets;
 using System.Text;
+using System.Threading.Tasks;
 using TeamSystem.Alyante.Security;
 using TORVAVAN;
 using Xunit;
@@ -84,20 +87,39 @@ public class FiscalLinkTests : IClassFixture<StandIn>
     }
 
     [Fact]
-    public void ProxyConfigIsRead()
+    public void LoginGoesThroughTheProxyOfProxyConfig()
     {
         string file = Path.Combine(Path.GetDirectoryName(typeof(CGCLS_FISCLINKWS).Assembly.Location), "ProxyConfig.xml");
         string pwd = Convert.ToBase64String(Encoding.UTF8.GetBytes(new PasswordStorage().XORDecrypt("proxypwd")));
+        var proxy = new TcpListener(IPAddress.Loopback, 0);
+        proxy.Start();
+        string requestLine = null;
+        Task.Run(() =>
+        {
+            using (var c = proxy.AcceptTcpClient())
+            {
+                var stream = c.GetStream();
+                var reader = new StreamReader(stream, Encoding.ASCII);
+                requestLine = reader.ReadLine();
+                while (!string.IsNullOrEmpty(reader.ReadLine())) { }
+                byte[] reply = Encoding.ASCII.GetBytes("HTTP/1.1 502 Bad Gateway\r\nContent-Length: 0\r\nConnection: close\r\n\r\n");
+                stream.Write(reply, 0, reply.Length);
+            }
+        });
+        // Mono never proxies a loopback target: the endpoints name 0.0.0.0, which only the proxy sees.
+        var ws = new CGCLS_FISCLINKWS { Username = User, Password = Pwd, Endpoint_login = "http://0.0.0.0:9", Endpoint_regV3 = "http://0.0.0.0:9", Endpoint_FisclinkWS = "http://0.0.0.0:9" };
         try
         {
-            File.WriteAllText(file, "<proxyconfig><type>CURLPROXY_HTTP</type><url>http://127.0.0.1</url><port>3128</port><user>proxyuser</user><pwd>" + pwd + "</pwd></proxyconfig>");
-            Assert.Equal("", Login(Client(), TaxId, new LoginResponseDTO()));
+            File.WriteAllText(file, "<proxyconfig><type>CURLPROXY_HTTP</type><url>http://127.0.0.1</url><port>" + ((IPEndPoint)proxy.LocalEndpoint).Port + "</port><user>proxyuser</user><pwd>" + pwd + "</pwd></proxyconfig>");
+            Assert.Equal("Si è verificato un errore, i parametri utilizzati non sono corretti ", Login(ws, TaxId, new LoginResponseDTO()));
+            Assert.Equal("POST http://0.0.0.0:9/v2/nonces HTTP/1.1", requestLine);
 
             File.WriteAllText(file, "<proxyconfig><type>CURLPROXY_HTTP</type><url>http://127.0.0.1</url></proxyconfig>");
             Assert.NotEqual("", Login(Client(), TaxId, new LoginResponseDTO()));
         }
         finally
         {
+            proxy.Stop();
             File.Delete(file);
         }
     }

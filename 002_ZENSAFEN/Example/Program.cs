@@ -30,7 +30,9 @@ class Program
         var login = new LoginResponseDTO();
         string error = "";
         ws.Login(ref loginReq, ref login, ref error);
-        Console.WriteLine("login: error='{0}' token_type={1} access_token={2} expires_in={3}", error, login.token_type, login.access_token, login.expires_in);
+        // A late-bound host reaches the reply only through _LoginResponseDTO.
+        _LoginResponseDTO reply = login;
+        Console.WriteLine("login: error='{0}' token_type={1} access_token={2} expires_in={3}", error, reply.token_type, reply.access_token, reply.expires_in);
         if (error != null && error != "") return 1;
 
         string id = a[4], sha = ws.getHashSha256(id);
@@ -40,15 +42,15 @@ class Program
                 { var req = new CheckContractRequestDTO { key = a[4] }; var resp = new CheckContractResponseDTO { status = "non verificato" }; ws.CheckContract(ref req, ref resp); Print("checkcontract", resp); break; }
             case "webinit":
                 {
-                    var req = new WebInitRequestDTO { IDDich = id, DichType = a.ElementAtOrDefault(5), DichInfo = a.ElementAtOrDefault(6), IDSystem = "web", TokenAuth = login.access_token };
+                    var req = new WebInitRequestDTO { IDDich = id, DichType = a.ElementAtOrDefault(5), DichInfo = a.ElementAtOrDefault(6), IDSystem = "web", TokenAuth = reply.access_token };
                     var resp = new WebInitResponseDTO(); ws.WebInit(ref req, ref resp); Print("webinit", resp); break;
                 }
             case "webgetstatus":
-                { var req = new WebGetStatusRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebGetStatusResponseDTO(); ws.WebGetStatus(ref req, ref resp); Print("webgetstatus", resp); break; }
+                { var req = new WebGetStatusRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = reply.access_token }; var resp = new WebGetStatusResponseDTO(); ws.WebGetStatus(ref req, ref resp); Print("webgetstatus", resp); break; }
             case "webclose":
-                { var req = new WebCloseRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebCloseResponseDTO(); ws.WebClose(ref req, ref resp); Print("webclose", resp); break; }
+                { var req = new WebCloseRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = reply.access_token }; var resp = new WebCloseResponseDTO(); ws.WebClose(ref req, ref resp); Print("webclose", resp); break; }
             case "webkill":
-                { var req = new WebKillRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = login.access_token }; var resp = new WebKillResponseDTO(); ws.WebKill(ref req, ref resp); Print("webkill", resp); break; }
+                { var req = new WebKillRequestDTO { IDDich = id, SHA = sha, IDSystem = "web", TokenAuth = reply.access_token }; var resp = new WebKillResponseDTO(); ws.WebKill(ref req, ref resp); Print("webkill", resp); break; }
             default: Console.WriteLine("unknown call " + a[3]); return 2;
         }
         return 0;

@@ -51,8 +51,9 @@ public class ClsIvawsTests : IClassFixture<StandIn>
         string error;
         Client("IvaSecret.1", out login, out error);
         Assert.Null(error);
-        Assert.Equal("Bearer", login.token_type);
-        Assert.False(string.IsNullOrEmpty(login.access_token));
+        _LoginResponseDTO reply = login;
+        Assert.Equal("Bearer", reply.token_type);
+        Assert.False(string.IsNullOrEmpty(reply.access_token));
 
         Client("sbagliata", out login, out error);
         Assert.Equal("Error", error);
@@ -116,8 +117,15 @@ public class ClsIvawsTests : IClassFixture<StandIn>
     }
 
     [Fact]
-    public void DeCompressGivesBackPlainText()
+    public void DeCompressInflatesBase64ZlibAndGivesBackPlainText()
     {
+        var packed = new MemoryStream();
+        using (var zlib = new ICSharpCode.SharpZipLib.Zip.Compression.Streams.DeflaterOutputStream(packed))
+        {
+            byte[] text = System.Text.Encoding.UTF8.GetBytes("<dichiarazione>quadro VE è pronto</dichiarazione>");
+            zlib.Write(text, 0, text.Length);
+        }
+        Assert.Equal("<dichiarazione>quadro VE è pronto</dichiarazione>", new CLS_IVAWS().DeCompress(Convert.ToBase64String(packed.ToArray())));
         Assert.Equal("testo semplice", new CLS_IVAWS().DeCompress("testo semplice"));
     }
 

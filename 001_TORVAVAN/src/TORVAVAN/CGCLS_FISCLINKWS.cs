@@ -216,7 +216,7 @@ namespace TORVAVAN
                 // process.
                 ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
 
-                var clHomeLogin = new RestClient(client);
+                var clHomeLogin = new RestClient(client) { Proxy = proxy };
 
                 // No token exists yet, so these default headers go out without Authorization. The
                 // objAuth values are still the ones from any earlier login.
@@ -344,7 +344,7 @@ namespace TORVAVAN
                 ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
                 var client = endpoint_login;
 
-                var clHomeLogin = new RestClient(client);
+                var clHomeLogin = new RestClient(client) { Proxy = proxy };
 
                 AddDefaultHeaderParameters(clHomeLogin, "application/json");
 
@@ -400,7 +400,7 @@ namespace TORVAVAN
                     ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
                     var client = endpoint_regV3;
 
-                    var clHomeLogin = new RestClient(client);
+                    var clHomeLogin = new RestClient(client) { Proxy = proxy };
 
                     AddDefaultHeaderParameters(clHomeLogin, "application/json", true);
 
@@ -468,7 +468,7 @@ namespace TORVAVAN
             {
                 var client = endpoint_FisclinkWS;
 
-                clientFiscalCommunication = new RestClient(client);
+                clientFiscalCommunication = new RestClient(client) { Proxy = proxy };
 
                 ServicePointManager.Expect100Continue = true;
                 // These are process-wide ServicePointManager settings. They affect every HTTP
@@ -534,7 +534,7 @@ namespace TORVAVAN
                 var request = CreateFiscalCommunicationStateRestRequest(hubId);
 
                 var client = endpoint_FisclinkWS;
-                clientFiscalCommunication = new RestClient(client);
+                clientFiscalCommunication = new RestClient(client) { Proxy = proxy };
 
                 var response = clientFiscalCommunication.Execute(request);
 

@@ -65,13 +65,9 @@ namespace ZENSAFEN
         {
             try
             {
-                // Encoding to base64 and straight back yields the same UTF-8 bytes, so the
-                // inflater reads the string's UTF-8 encoding. Compressed bytes that are not valid
-                // UTF-8 will not survive the string round trip, and inflation then fails and
-                // returns the input.
-                byte[] testbytes = System.Text.Encoding.UTF8.GetBytes(text);
-                string base64input = Convert.ToBase64String(testbytes);
-                MemoryStream input = new MemoryStream(Convert.FromBase64String(base64input));
+                // The text is Base64 of the compressed bytes; text that is not Base64 ends in the
+                // catch and is returned as it is.
+                MemoryStream input = new MemoryStream(Convert.FromBase64String(text));
                 MemoryStream output = new MemoryStream();
                 // Only inputCloned is disposed by the using block; input, output and outputStream
                 // are left to the garbage collector.
@@ -93,7 +89,7 @@ namespace ZENSAFEN
             }
             catch(Exception e)
             {
-                // Includes a null text, since GetBytes throws on null.
+                // Includes a null text, since FromBase64String throws on null.
                 return text;
             }
             
@@ -176,6 +172,10 @@ namespace ZENSAFEN
         string token { get; set; }
         string agyoId { get; set; }
         bool attivazioneServizio { get; set; }
+        string token_type { get; set; }
+        string access_token { get; set; }
+        string expires_in { get; set; }
+        string refresh_token { get; set; }
     }
 
     /// <summary>
