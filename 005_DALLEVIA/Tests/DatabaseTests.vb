@@ -33,15 +33,15 @@ Public Class DatabaseTests
         Sql("GAMMA", "CREATE TABLE FW14_OBJSCRIPT (FW14_NOME varchar(50)); CREATE TABLE FW95_SETTINGS (FW95_CODICE varchar(20), FW95_VALORE varchar(20)); INSERT INTO FW95_SETTINGS VALUES ('Versione', '07.01.00')")
         Sql("NOVER", "CREATE TABLE FW14_OBJSCRIPT (FW14_NOME varchar(50)); CREATE TABLE FW95_SETTINGS (FW95_CODICE varchar(20), FW95_VALORE varchar(20))")
         ScriptDirectory = Path.Combine(Root, "Script")
+        WriteScript(Path.Combine("FRAMEWORK", "003_conta.sql"), "PRINT 'conta'" & vbCrLf)
         WriteScript(Path.Combine("FRAMEWORK", "001_impostazioni.sql"), "PRINT 'Aggiornamento impostazioni'" & vbCrLf & "UPDATE FW95_SETTINGS SET FW95_VALORE = '07.02.00' WHERE FW95_CODICE = 'Versione'" & vbCrLf & "GO" & vbCrLf)
+        WriteScript(Path.Combine("FRAMEWORK", "002_riempi.sql"), "PRINT 'riempi'" & vbCrLf)
         WriteScript(Path.Combine("R0702", "CONT", "010_cont.sql"), "CREATE TABLE CONT01 (CONT01_ID int)" & vbCrLf & "GO" & vbCrLf & "INSERT INTO CONT01 VALUES (1);" & vbCrLf & "INSERT INTO CONT01 VALUES (2)" & vbCrLf & "GO" & vbCrLf)
         WriteScript(Path.Combine("R0702", "CONT", "leggimi.txt"), "non uno script")
         Environment.SetEnvironmentVariable("PATH", Path.Combine(Stubs, "sqlcmd") & ":" & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' CheckFW96Build leaves the shared connection open.
-        CloseConnection()
         SqlConnection.ClearAllPools()
         Server.Kill()
         Server.WaitForExit()
@@ -81,7 +81,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub ScriptsUpdateTheDatabase()
         Dim rst As DataTable = Engine.GetRstScript()
-        Assert.Equal(New String() {"FRAMEWORK/001_impostazioni.sql/", "CONT/010_cont.sql/R0702"}, rst.Rows.Cast(Of DataRow)().Select(Function(r) r("FW96_MODULO") & "/" & r("FW96_NOMEFILE") & "/" & r("RELEASE")).OrderByDescending(Function(s) s.StartsWith("F")))
+        Assert.Equal(New String() {"FRAMEWORK/001_impostazioni.sql/", "FRAMEWORK/002_riempi.sql/", "FRAMEWORK/003_conta.sql/", "CONT/010_cont.sql/R0702"}, rst.Rows.Cast(Of DataRow)().Select(Function(r) r("FW96_MODULO") & "/" & r("FW96_NOMEFILE") & "/" & r("RELEASE")))
 
         Frm.Txt_ErrScript.Text = ""
         Assert.True(Engine.ExecuteSingleScript(SaWorkstation, "GAMMA", SaLogin, SaPassword, Path.Combine(ScriptDirectory, "FRAMEWORK", "001_impostazioni.sql"), "FRAMEWORK"))
@@ -92,6 +92,8 @@ Public Class DatabaseTests
         Engine.UpdateDatabaseFix(SaWorkstation, "NOVER", SaLogin, SaPassword, rst)
         Assert.Equal("2", Sql("NOVER", "SELECT COUNT(*) FROM CONT01"))
         Assert.Contains("file 010_cont.sql", Frm.Txt_ErrScript.Text)
+        ' The check before the scripts (CheckFW96Build) has released the shared connection.
+        Assert.True(TestConnessione(False))
     End Sub
 
 End Class

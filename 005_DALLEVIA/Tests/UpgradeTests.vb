@@ -19,7 +19,6 @@ Public Class UpgradeTests
         DestinationDirectory = Inst
         GAMMA_SPRINT = False
         ErroriInstallazione = False
-        SourceDirectories.Clear()
         Environment.CurrentDirectory = Root
     End Sub
 
@@ -149,17 +148,35 @@ Public Class UpgradeTests
         Frm.Txt_DirLocale.Text = Inst
         Invoke("VerificaRequisitiMinimiInstallazione")
         Assert.Equal(New String() {"build 0000000090", "build 0000000100"}, SourceDirectories.Select(Function(d) d.Split("\"c)(1)))
+        ' Back to the install folder and another installation: only its builds are sources.
+        buildInstallata = "0000000090"
+        Invoke("VerificaRequisitiMinimiInstallazione")
+        Assert.Equal(New String() {"build 0000000090"}, SourceDirectories.Select(Function(d) d.Split("\"c)(1)))
 
         WriteFile(Path.Combine(Inst, "FRAMEWORK", "EXE", "Vecchio.dll.PendingOverwrite"), "x", Stamp)
         Frm.GetType().GetField("Engine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Frm, Engine)
         Dim moduli() As Modulo = Engine.GetModuli()
         Invoke("CaricaModuli", New Object() {moduli})
+        Invoke("CaricaModuli", New Object() {moduli})
+        Assert.Equal(moduli.Select(Function(m) m.Chiave), Frm.Lvw_Moduli.Items.Cast(Of ListViewItem)().Select(Function(i) i.Name))
         Invoke("Install", New Object() {moduli})
 
         Assert.True(ErroriInstallazione)
         Assert.Contains("Vecchio.dll pending presente", Frm.Txt_ErroriInst.Text)
         Assert.True(File.Exists(Path.Combine(Inst, "FRAMEWORK", "EXE", "Nuovo.dll")))
         Assert.False(File.Exists(Path.Combine(Inst, "FRAMEWORK", "EXE", "setupincorso")))
+    End Sub
+
+    <Fact>
+    Public Sub VerificaRuntimeLooksForTheProgramInTheRegistry()
+        ' The README's test command points MONO_REGISTRY_PATH at Tests/Registry, which holds "SolraDex Runtime".
+        ApplicationPath = Root
+        File.WriteAllText(Path.Combine(Root, "CHECKSETUP"), "[CheckRuntime]" & vbCrLf & "Programs=Altro Programma;solradex runtime" & vbCrLf)
+        Assert.False(Invoke("VerificaRuntime"))
+        Assert.Equal(0, Frm.List5Sistema.Items.Count)
+        File.WriteAllText(Path.Combine(Root, "CHECKSETUP"), "[CheckRuntime]" & vbCrLf & "Programs=Altro Programma" & vbCrLf)
+        Assert.True(Invoke("VerificaRuntime"))
+        Assert.Equal("- SolraDex Runtime non risulta installato", Frm.List5Sistema.Items(0).Text)
     End Sub
 
     <Fact>

@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.io
+Imports System.Linq
 Imports Ionic.Zip
 ''' <summary>
 ''' Drives file extraction, copy, removal and registration for the setup form, plus SQL script
@@ -1280,9 +1281,9 @@ ErrHandler:
 
         ' A group folder with subfolders is read one module per subfolder. A group folder without
         ' subfolders is treated as a module itself.
-        For Each DirectoryGruppoScript In DirectoryScript.GetDirectories()
+        For Each DirectoryGruppoScript In DirectoryScript.GetDirectories().OrderBy(Function(d) d.Name, StringComparer.OrdinalIgnoreCase)
             If DirectoryGruppoScript.GetDirectories().Length > 0 Then
-                For Each DirectoryModulo In DirectoryGruppoScript.GetDirectories()
+                For Each DirectoryModulo In DirectoryGruppoScript.GetDirectories().OrderBy(Function(d) d.Name, StringComparer.OrdinalIgnoreCase)
                     RstScript = GetRstScriptDirectory(DirectoryModulo, RstScript)
                 Next
             Else
@@ -1307,8 +1308,8 @@ ErrHandler:
         NomeModulo = Trim(ModuloDir.Name) 'devo farlo qui per non assegnarlo ad ogni iterazione
 
         'Legge files SQL
-        For Each CurrentFile In ModuloDir.GetFiles()
-            ' Only .SQL files are read. Row order follows GetFiles, which promises no sort order.
+        For Each CurrentFile In ModuloDir.GetFiles().OrderBy(Function(f) f.Name, StringComparer.OrdinalIgnoreCase)
+            ' Only .SQL files are read, in name order, as the numbered scripts expect.
             If UCase(GetFileExtension(CurrentFile.Name)) = "SQL" Then
                 NomeFile = Trim(CurrentFile.Name)
                 newRow = RstScript.NewRow
@@ -1489,6 +1490,8 @@ ErrHandler:
         ' A row here means FW96_RELEASE_FW97 is still fixed-length char. Once it is varchar the
         ' check finds nothing, so the conversion runs at most once per database.
         If rstRes.Read Then
+            ' The reader is closed first: the connection takes no other command while it is open.
+            rstRes.Close()
             ' The primary key must be dropped before the key column can change type. It is then
             ' recreated with the release column first.
             strUpdate = "ALTER TABLE FW96_SCRIPT DROP CONSTRAINT XPKFW96_SCRIPT; ALTER TABLE FW96_SCRIPT ALTER COLUMN FW96_RELEASE_FW97 varchar(20) NOT NULL; ALTER TABLE FW96_SCRIPT ADD CONSTRAINT [XPKFW96_SCRIPT] PRIMARY KEY CLUSTERED (  [FW96_RELEASE_FW97] ASC, [FW96_MODULO] ASC, [FW96_NOMEFILE] Asc )"
@@ -1501,9 +1504,11 @@ ErrHandler:
 
         rstScript = Nothing
         rstScript2 = Nothing
+        MDLFW_CONNECTION.CloseConnection()
         Exit Sub
 Errhandler:
         Err.Clear()
+        MDLFW_CONNECTION.CloseConnection()
         Exit Sub
     End Sub
 

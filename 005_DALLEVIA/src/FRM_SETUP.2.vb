@@ -94,6 +94,7 @@ Partial Class FRM_SETUP
         Else
 
             ' UBound is the last index, so a value of 4 adds five modules, indexes 0 to 4.
+            Lvw_Moduli.Items.Clear()
             For i = 0 To CShort(CDec(k))
                 Item = Lvw_Moduli.Items.Add(Moduli(i).Chiave, Moduli(i).Label, "")
                 ' Every module starts checked; the user unchecks the ones not wanted.
@@ -229,7 +230,7 @@ CmdConverti_ClickErr:
 
         DirectoryName = BrowseFolder(Me.Handle.ToInt32, "Selezionare la directory")
 
-        If Not IsNothing(DirectoryName) Then
+        If DirectoryName <> "" Then
             ' The global and the text box are set together so the path shown always matches the
             ' one used.
             DestinationDirectory = DirectoryName
@@ -249,7 +250,7 @@ CmdConverti_ClickErr:
 
         DirectoryName = BrowseFolder(Me.Handle.ToInt32, "Selezionare la directory")
 
-        If Not IsNothing(DirectoryName) Then
+        If DirectoryName <> "" Then
             ScriptDirectory = DirectoryName
             Txt_DirScript.Text = DirectoryName
         End If

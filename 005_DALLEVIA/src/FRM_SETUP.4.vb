@@ -483,6 +483,7 @@ Err:
         Dim UltimaBuild As String = ""
         ' With no installed build, only folders named up to "build 0000000000" can qualify.
         Dim buildNumberInst As String = IIf(MDL_SETUP.buildInstallata = "", "0000000000", MDL_SETUP.buildInstallata)
+        MDL_SETUP.SourceDirectories.Clear()
         If BuildDirectories.Length > 0 Then
             Array.Sort(BuildDirectories)
             Dim LastEl() As String

@@ -9,12 +9,14 @@ TARGET/media        the media: a copy of the wizard's program folder (PROGRAM_FO
 TARGET/installazione/SolraDex Software/Gamma Enterprise
                     an installation at version 07.01.00.0045, build 0000000100, fiscal version 5
 TARGET/windows      a folder for windir (Fonts, Crystal); TARGET/temp for TEMP
+TARGET/registry     Mono's registry for MONO_REGISTRY_PATH: the runtime that CHECKSETUP's
+                    [CheckRuntime] Programs names, as an Uninstall key of HKLM
 TARGET/sqldata      the databases of the SQL Server stand-in: GAMMA (version 07.01.00), NOVER (no
                     version row), ALTRO (not one of the program's); the media hold Script/ with
                     a module folder and a group folder, and LANDATIA.INI for the connection panel
 
 Then, from TARGET/media (the working folder holds CHECKSETUP and VERSIONEUPGRADE):
-  MONO_IOMAP=all windir=TARGET/windows TEMP=TARGET/temp mono DALLEVIA.exe
+  MONO_IOMAP=all MONO_REGISTRY_PATH=TARGET/registry windir=TARGET/windows TEMP=TARGET/temp mono DALLEVIA.exe
 and choose the installation folder, written with backslashes as on Windows:
   \tmp\sample\installazione\SolraDex Software\Gamma Enterprise   (for TARGET=/tmp/sample)
 """
@@ -43,7 +45,11 @@ def archive(path, files):
 
 shutil.rmtree(target, ignore_errors=True)
 shutil.copytree(prog, media)
-write(os.path.join(media, "CHECKSETUP"), "[CheckProcessiStd]\r\nProcess0=Startup\r\nProcess1=Gamma\r\n")
+write(os.path.join(media, "CHECKSETUP"), "[CheckProcessiStd]\r\nProcess0=Startup\r\nProcess1=Gamma\r\n"
+      "[CheckRuntime]\r\nPrograms=SolraDex Runtime\r\n")
+# Mono's registry (MONO_REGISTRY_PATH=TARGET/registry) with the runtime under HKLM's Uninstall key.
+write(os.path.join(target, "registry", "LocalMachine", "software", "microsoft", "windows", "currentversion", "uninstall",
+                   "solradexruntime", "values.xml"), '<values><value name="DisplayName" type="string">SolraDex Runtime</value></values>')
 write(os.path.join(media, "VERSIONEUPGRADE"), "[Setup]\r\nVersioneMin=07.00.00\r\nVersioneMax=07.02.00\r\nBuildMin=0000000050\r\n"
       "VersioneFiscaleMin=20144\r\nVersioneFiscaleMax=20149\r\n")
 write(os.path.join(media, "Windows", "Fonts", "Sample.ttf"), "font")
