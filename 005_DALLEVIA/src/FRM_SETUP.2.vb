@@ -93,8 +93,9 @@ Partial Class FRM_SETUP
             Cmd_Avanti.Enabled = False
         Else
 
-            ' UBound is the last index, so a value of 4 adds five modules, indexes 0 to 4.
+            ' The list is emptied first, since this panel can be shown more than once.
             Lvw_Moduli.Items.Clear()
+            ' UBound is the last index, so a value of 4 adds five modules, indexes 0 to 4.
             For i = 0 To CShort(CDec(k))
                 Item = Lvw_Moduli.Items.Add(Moduli(i).Chiave, Moduli(i).Label, "")
                 ' Every module starts checked; the user unchecks the ones not wanted.
