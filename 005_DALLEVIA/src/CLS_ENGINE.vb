@@ -177,6 +177,7 @@ ErrHandler:
 
                 DirectoryDest = DestinationDirectory & "\" & Modulo & "\Runtime"
                 DirNumFiles = GetDirectoryFileCount(DirectoryDest, True)
+                DirCurNumFiles = 0
 
                 UninstallDirectoryRuntime(DirectoryDest)
 
@@ -259,7 +260,7 @@ ErrHandler:
                     ' above handled them.
                     If Not isNet Then
                         If IsActiveXComponent(CurrentFile.Name) Then
-                            UnregisterActiveXComponent(CurrentFile.FullName, CurrentFile.Extension.ToUpper = "EXE")
+                            UnregisterActiveXComponent(CurrentFile.FullName, CurrentFile.Extension.ToUpper = ".EXE")
                         End If
                     End If
 
@@ -385,7 +386,7 @@ ErrHandler:
                     System.Windows.Forms.Application.DoEvents()
 
                     FilePath = CurrentFile.FullName
-                    Call UnregisterActiveXComponent(FilePath, CurrentFile.Extension.ToUpper = "EXE")
+                    Call UnregisterActiveXComponent(FilePath, CurrentFile.Extension.ToUpper = ".EXE")
 
                     File.Delete(CurrentFile.FullName)
                     If File.Exists(FilePath) Then
@@ -627,7 +628,7 @@ ErrHandler:
 
                             Else
                                 If IsActiveXComponent(DestFileInfo.Name) Then
-                                    UnregisterActiveXComponent(DestFileInfo.FullName, DestFileInfo.Extension.ToUpper = "EXE")
+                                    UnregisterActiveXComponent(DestFileInfo.FullName, DestFileInfo.Extension.ToUpper = ".EXE")
                                 End If
 
                                 ' Resetting the attributes to Archive alone clears ReadOnly and
@@ -654,7 +655,7 @@ ErrHandler:
             If IsActiveXComponent(SourceFileInfo.Name) Then
                 ' ActiveX files are registered at their destination path after copying, and the
                 ' method stops there.
-                Call RegisterActiveXComponent(DestinationFilePath, DestFileInfo.Extension.ToUpper = "EXE")
+                Call RegisterActiveXComponent(DestinationFilePath, DestFileInfo.Extension.ToUpper = ".EXE")
                 Exit Sub
             End If
         End If
@@ -797,12 +798,14 @@ ErrHandlerFileCheck:
             End If
 
         End With
+        ZipManager.Dispose()
         DirectoryInfoDest = Nothing
         FoundFile = Nothing
 
         Exit Sub
 ErrHandler:
         ShowError(Err, "UpgradeDirectoryZip")
+        If Not ZipManager Is Nothing Then ZipManager.Dispose()
         Exit Sub
     End Sub
 
@@ -850,10 +853,10 @@ ErrHandler:
                     FileOriTime = DirectoryInfoOld.LastWriteTime
                     ' Both times are compared as text built from the same format. Equal text
                     ' leaves the file as it is and skips registration.
-                    DaAggiornare = FileZipTime.ToString("dd/MM/yyyy mm:ss") <> FileOriTime.ToString("dd/MM/yyyy mm:ss")
+                    DaAggiornare = FileZipTime.ToString("yyyy/MM/dd HH:mm:ss") <> FileOriTime.ToString("yyyy/MM/dd HH:mm:ss")
                     If DaAggiornare Then
                         If checkAggiornaMenoRecenti = "1" Then
-                            DaAggiornare = FileZipTime.ToString("dd/MM/yyyy mm:ss") > FileOriTime.ToString("dd/MM/yyyy mm:ss")
+                            DaAggiornare = FileZipTime.ToString("yyyy/MM/dd HH:mm:ss") > FileOriTime.ToString("yyyy/MM/dd HH:mm:ss")
                         End If
                     End If
                     On Error GoTo ErrHandlerFileOverwrite
@@ -861,7 +864,7 @@ ErrHandler:
                         ' The old component is unregistered before it is overwritten so stale
                         ' registration does not point at replaced code.
                         If IsActiveXComponent(DirectoryInfoOld.Name) Then
-                            UnregisterActiveXComponent(DirectoryInfoOld.FullName, DirectoryInfoOld.Extension.ToUpper = "EXE")
+                            UnregisterActiveXComponent(DirectoryInfoOld.FullName, DirectoryInfoOld.Extension.ToUpper = ".EXE")
                         End If
                         ' Clears ReadOnly and Hidden so the overwriting extract can replace the
                         ' file.
@@ -879,7 +882,7 @@ ErrHandler:
 
         ' Registration runs after the extraction above, whether the file was new or overwritten.
         If IsActiveXComponent(FileOriName) Then
-            Call RegisterActiveXComponent(DestinationFilePath, DirectoryInfoOld.Extension.ToUpper = "EXE")
+            Call RegisterActiveXComponent(DestinationFilePath, DirectoryInfoOld.Extension.ToUpper = ".EXE")
             Exit Sub
         End If
         If GetFileExtension(FileOriName) = "VBL" Then
@@ -1072,19 +1075,19 @@ ErrHandler:
 
         If ret = 0 Then
             Call CloseHandle(PI.hProcess)
-            Call FreeLibrary(PI.hProcess)
+            Call CloseHandle(PI.hThread)
         ElseIf MsgBox("Timeout nell'esecuzione. SQLScript modulo " & Modulo & "; file " & ScriptFile.Name, MsgBoxStyle.OkCancel Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, LabelMsgboxApplicazione) = MsgBoxResult.Retry Then
-            Call FreeLibrary(PI.hProcess)
             ret = GetExitCodeProcess(PI.hProcess, ret)
-            Call ExitProcess(ret)
+            Call TerminateProcess(PI.hProcess, ret)
             Call CloseHandle(PI.hProcess)
+            Call CloseHandle(PI.hThread)
             Call ExecuteSingleScript(Server, Database, Login, Password, Path, Modulo, EnableLog)
             Return Restore
         Else
-            Call FreeLibrary(PI.hProcess)
             ret = GetExitCodeProcess(PI.hProcess, ret)
-            Call ExitProcess(ret)
+            Call TerminateProcess(PI.hProcess, ret)
             Call CloseHandle(PI.hProcess)
+            Call CloseHandle(PI.hThread)
             Restore = False
             mMainForm.Txt_ErrScript.Text = mMainForm.Txt_ErrScript.Text & "SQLScript modulo " & Modulo & "; file " & ScriptFile.Name & ": Timeout nell'esecuzione." & vbCrLf
             Return Restore
@@ -1295,7 +1298,7 @@ ErrHandler:
         Exit Function
 ErrHandler:
         Err.Clear()
-        Resume
+        Resume Next
     End Function
 
     Friend Function GetRstScriptDirectory(ByVal ModuloDir As DirectoryInfo, ByVal RstScript As DataTable) As DataTable
@@ -1445,6 +1448,7 @@ ErrHandler:
         Exit Function
 ErrHandler:
         MsgBox("Errore n. " & Err.Number & " " & Err.Description & ". GetModuli", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+        If Not fileread Is Nothing Then fileread.Close()
     End Function
 
     Function CaricaReleaseIni()

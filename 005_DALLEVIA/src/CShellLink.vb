@@ -63,7 +63,7 @@ Public Class cShellLink
         Sub SetIDList(pidl As Integer)
         Sub GetDescription(<Out> <MarshalAs(UnmanagedType.LPStr)> pszName As StringBuilder, cch As Integer)
         Sub SetDescription(<MarshalAs(UnmanagedType.LPStr)> pszName As String)
-        Sub GetWorkingDirectory(pszDir As StringBuilder, cch As Integer)
+        Sub GetWorkingDirectory(<Out> <MarshalAs(UnmanagedType.LPStr)> pszDir As StringBuilder, cch As Integer)
         Sub SetWorkingDirectory(<MarshalAs(UnmanagedType.LPStr)> pszDir As String)
         Sub GetArguments(<Out> <MarshalAs(UnmanagedType.LPStr)> pszArgs As StringBuilder, cch As Integer)
         Sub SetArguments(<MarshalAs(UnmanagedType.LPStr)> pszArgs As String)
@@ -94,7 +94,7 @@ Public Class cShellLink
     ' Show Command
     Enum SHOW
         Maximized = &H3
-        Normal = &H5
+        Normal = &H1
         Minimized = &H7
     End Enum
 #End Region
@@ -210,9 +210,8 @@ Public Class cShellLink
         If SHGetSpecialFolderLocation(hwnd, Id, pidl) = 0 Then
             If SHGetPathFromIDList(pidl, sPath) <> 0 Then
                 GetSystemFolderPath = sPath.ToString
-            Else
-                CoTaskMemFree(pidl)
             End If
+            CoTaskMemFree(pidl)
         End If
     End Function
 

@@ -33,7 +33,11 @@ Partial Class FRM_SETUP
         LST_DATABASE.Items.Clear()
 
         ' If the server connection fails, the list stays cleared and the function returns 0.
-        If Not OpenConnection(False, "") Then Return CaricaDatabase
+        If Not OpenConnection(False, "") Then
+            Me.Cursor = Cursors.Default
+            Cmd_AllineaDB.Enabled = True
+            Return CaricaDatabase
+        End If
 
         Sql = "EXEC sp_databases"
         cmd = New SqlCommand(Sql, Gcon_Connect)
@@ -148,9 +152,9 @@ Partial Class FRM_SETUP
                     End If
                 Next
             End If
-            ' An empty ScriptDirectory means no location was found, so the update is stopped
-            ' before any database is touched.
-            If ScriptDirectory = "" Then
+            ' A ScriptDirectory that still does not exist means no location was found, so the
+            ' update is stopped before any database is touched.
+            If Not Directory.Exists(ScriptDirectory) Then
                 MsgBox("Cartella Script su CD-ROM non trovata o non raggiungibile. Specificare il percorso delle cartella 'Script' nel pannello precedente.", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                 Exit Sub
             End If
@@ -205,6 +209,7 @@ CmdConverti_ClickErr:
         Me.Cursor = Cursors.Default
         Bar_Progress.Value = 0
         Bar_Progress.Visible = False
+        EnableButtons()
     End Sub
 
     Private Sub Cmd_Install_Click(ByRef Index As Short)

@@ -256,6 +256,8 @@ errore:
 
             End If
 
+            ' A root that cannot be read leaves Drive unset: the free space then shows as 0.
+            AvailableSpace = 0
             AvailableSpace = Drive.AvailableFreeSpace
 
             ' Both values are in bytes and are shown in KB. For example, 2,097,152 bytes free

@@ -162,6 +162,7 @@ Partial Friend Class FRM_SETUP
                 ' chosen.
                 If Not Directory.Exists(DestinationDirectory) Then
                     MsgBox("Directory destinazione inesistente o irraggiungibile", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
+                    EnableButtons()
                     Exit Sub
                 End If
 
@@ -260,7 +261,7 @@ Err:
         Dim C
 
         For Each C In Me.Controls
-            C.BackColor = System.Drawing.ColorTranslator.ToOle(Color.White)
+            C.BackColor = Color.White
         Next
 
         ' After the loop the button bar is given a non-white colour again.
@@ -287,7 +288,7 @@ Err:
         List1.Items.Add("e potrebbero compromettere l'installazione/aggiornamento del gestionale.")
         'TEST PER RICAVARE NOMI ALTERNATIVI PER L'APPLICATIVO
         tsExeNames = New List(Of String)()
-        If System.IO.File.Exists("CHECKSETUP") Then
+        If System.IO.File.Exists(ApplicationPath & "\" & "CHECKSETUP") Then
             While IsLineaValida
 
                 ' Reads Process0, Process1 and so on from section CheckProcessiStd, stopping at
@@ -307,8 +308,10 @@ Err:
             ' Optional file with one process name per line, added to the same list.
             Dim objReader As StreamReader = New StreamReader("CheckProcessiPrs")
             While objReader.Peek() <> -1
-                ' Every line is added as a process name, blank lines included.
-                tsExeNames.Add(objReader.ReadLine())
+                ' Every line is added as a process name; blank lines are skipped, since an empty
+                ' name would match every service.
+                linea = objReader.ReadLine()
+                If Trim(linea) <> "" Then tsExeNames.Add(linea)
             End While
             objReader.Close()
             objReader = Nothing

@@ -94,9 +94,9 @@ ErrorHandler:
         If versioneInstallata Is Nothing Then Return False
         Dim ris As Boolean = True
 
-        ' versioneInstallata must have at least 8 characters; only the first eight take part in
-        ' the range checks.
-        Dim verProgressive As String = versioneInstallata.ToString.Substring(0, 8)
+        ' Only the first eight characters of versioneInstallata take part in the range checks; a
+        ' shorter or empty version takes part whole.
+        Dim verProgressive As String = Microsoft.VisualBasic.Left(versioneInstallata.ToString, 8)
         ' Must run before the checks below, since it fills the bounds and versioneFiscale. In VB a
         ' Nothing string equals "", so bounds never read count as unset and skip their check.
         GetValToCheck()
@@ -235,6 +235,7 @@ ErrorHandler:
         picListPath.Image = ImageList1.Images(3)
         List5Sistema.Visible = False
         picListSistema.Image = ImageList1.Images(3)
+        picListUser.Image = ImageList1.Images(3)
 
         If List1.Visible = True Then
             List1.Visible = False
@@ -253,6 +254,7 @@ ErrorHandler:
         picListPath.Image = ImageList1.Images(3)
         List5Sistema.Visible = False
         picListSistema.Image = ImageList1.Images(3)
+        picListUser.Image = ImageList1.Images(3)
         If List2.Visible = True Then
             List2.Visible = False
             picLstComp.Image = ImageList1.Images(3)
@@ -269,6 +271,7 @@ ErrorHandler:
         picLstComp.Image = ImageList1.Images(3)
         List5Sistema.Visible = False
         picListSistema.Image = ImageList1.Images(3)
+        picListUser.Image = ImageList1.Images(3)
 
         If List3.Visible = True Then
             List3.Visible = False
@@ -430,7 +433,7 @@ ErrorHandler:
 
         tsExeNames = New List(Of String)
         Try
-            If IO.File.Exists("CHECKSETUP") Then
+            If IO.File.Exists(ApplicationPath & "\CHECKSETUP") Then
                 Dim strNames As String = ReadIniValue(ApplicationPath & "\CHECKSETUP", "CheckRuntime", "Programs")
                 ' Programs is a semicolon-separated list of DisplayName values matched against the
                 ' Uninstall registry key.

@@ -35,7 +35,7 @@ Module MDLFW_TMSCRYPT
     Private Declare Function CryptGetProvParam Lib "advapi32.dll" ( _
             ByVal hProv As Integer, _
             ByVal dwParam As Integer, _
-           ByRef pbData As Object, _
+           ByRef pbData As Byte, _
             ByRef pdwDataLen As Integer, _
             ByVal dwFlags As Integer) As Integer
 
@@ -229,11 +229,12 @@ Module MDLFW_TMSCRYPT
     End Function
     Private Sub HandleError(ByVal Error_Renamed As String)
         Debug.Print(Error_Renamed)
+        Err.Raise(vbObjectError + 998, "MDLFW_TMSCRYPT", Error_Renamed)
     End Sub
     Private Function ByteToStr(ByRef ByteArray() As Byte, ByVal lLength As Integer) As String
         Dim X As Integer
 
-        For X = LBound(ByteArray) To LBound(ByteArray) + lLength
+        For X = LBound(ByteArray) To LBound(ByteArray) + lLength - 1
             ByteToStr = ByteToStr & Chr(ByteArray(X))
         Next X
     End Function
@@ -269,7 +270,9 @@ Module MDLFW_TMSCRYPT
         End If
         getSalt = New String(Chr(1), saltLen)
         If (CryptGenRandom(cryptContext, saltLen, getSalt) = 0) Then
+            CryptReleaseContext(cryptContext, 0)
             Return ""
         End If
+        CryptReleaseContext(cryptContext, 0)
     End Function
 End Module

@@ -140,6 +140,7 @@ Module MDL_REGUTILITY
                 Else                                                'else
                     GetDWORDValue = "Error"                         'return error message
                     If DisplayErrorMsg Then ErrorMsg(rtn) 'Display error
+                    RegCloseKey(hKey)                               'Close subkey
                 End If
             Else                                                    'else
                 GetDWORDValue = "Error"                             'return error message
@@ -190,6 +191,7 @@ Module MDL_REGUTILITY
                 Else                                                'else
                     GetBinaryValue = "Error"                        'Return error message
                     If DisplayErrorMsg Then ErrorMsg(rtn) 'DIsplay error
+                    RegCloseKey(hKey)                               'Close subkey
                 End If
             Else                                                    'else
                 GetBinaryValue = "Error"                            'Get error message
@@ -203,7 +205,7 @@ Module MDL_REGUTILITY
         If MainKeyHandle <> 0 Then                                           'If valid key
             rtn = RegOpenKeyEx(MainKeyHandle, KeyName, 0, KEY_WRITE, hKey)  'Open key
             If rtn = ERROR_SUCCESS Then                                      'if no error
-                rtn = RegDeleteKey(hKey, KeyName)                           'Delete key pointed to
+                rtn = RegDeleteKey(MainKeyHandle, KeyName)                  'Delete key pointed to
                 rtn = RegCloseKey(hKey)                                     'Close key
             End If
         End If
@@ -259,6 +261,7 @@ Module MDL_REGUTILITY
             Case Else 'Unknown Error
                 ErrorText = "Undefined Error Code:  " & Str(lErrorCode)
         End Select
+        ErrorMsg = ErrorText
     End Function
     Public Function GetStringValue(ByRef SubKey As String, ByRef Entry As String)
         'Get the string value
@@ -273,15 +276,16 @@ Module MDL_REGUTILITY
                 rtn = RegQueryValueEx(hKey, Entry, 0, REG_SZ, sBuffer, lBufferSize) 'Get value
                 If rtn = ERROR_SUCCESS Then                         'if no error
                     rtn = RegCloseKey(hKey)                         'Close subkey
-                    sBuffer = Trim(sBuffer)                         'Set buffersize
+                    sBuffer = RTrim(sBuffer)                        'Set buffersize
                     ' On success lBufferSize holds the bytes written including the terminating
-                    ' null, so one is dropped. "abc" gives 4, then Left(..., 3). Trim has already
-                    ' removed the padding, along with any leading or trailing spaces that were
-                    ' part of the stored value.
+                    ' null, so one is dropped. "abc" gives 4, then Left(..., 3). RTrim has already
+                    ' removed the padding after the null, so leading and trailing spaces of the
+                    ' stored value stay.
                     GetStringValue = Left(sBuffer, lBufferSize - 1) 'Return value
                 Else                                                'else
                     GetStringValue = "Error"
                     If DisplayErrorMsg Then ErrorMsg(rtn) 'Display error
+                    RegCloseKey(hKey)                               'Close subkey
                 End If
             Else                                                    'else
                 GetStringValue = "Error"
@@ -300,9 +304,11 @@ Module MDL_REGUTILITY
         I = InStr(KeyName, "\")                                             'Find first '\' in the key
 
         ' Option Compare Text makes this prefix test case-insensitive. On a failed format check
-        ' only the message box runs, and neither Keyhandle nor KeyName is assigned.
+        ' the message box runs and Keyhandle is set to 0, so the caller skips the operation;
+        ' KeyName is left as it is.
         If (Left(KeyName, 5) <> "HKEY_") Or (Right(KeyName, 1) = "\") Then  'if first 5 letters dont spell HKEY_ or last letter is \ then
             MsgBox("Incorrect Format:" & Chr(10) & Chr(10) & KeyName)       'Simple error checking
+            Keyhandle = 0
         ElseIf I = 0 Then                                                   'get the main key here.
             Keyhandle = GetMainKeyHandle(KeyName)                           'Set main key handle
             KeyName = ""                                                    'Reset key to blank
@@ -383,6 +389,7 @@ Module MDL_REGUTILITY
             ' passed in by the caller is kept.
             If ErrInfo = "" And RetVal = "" Then _
                 ErrInfo = "No value found for requested registry key"
+            If Not SubKey Is Nothing Then SubKey.Close()
         End Try
 
         Return RetVal

@@ -136,6 +136,7 @@ Module MDL_SETUP
     Declare Function GetExitCodeThread Lib "kernel32" (ByVal hThread As Integer, ByRef lpExitCode As Integer) As Integer
     Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
     Declare Sub ExitThread Lib "kernel32" (ByVal dwExitCode As Integer)
+    Declare Function TerminateThread Lib "kernel32" (ByVal hThread As Integer, ByVal dwExitCode As Integer) As Integer
     Declare Sub ExitProcess Lib "kernel32" (ByVal uExitCode As Integer)
     Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
     Private Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
@@ -147,7 +148,7 @@ Module MDL_SETUP
     Private Declare Function SHGetSpecialFolderLocation Lib "shell32.dll" (ByVal hwndOwner As Integer, ByVal nFolder As Integer, ByRef pidl As ITEMIDLIST) As Integer
     Private Declare Function RegCreateKey Lib "advapi32.dll" Alias "RegCreateKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByRef phkResult As Integer) As Integer
     Private Declare Function RegCreateKeyEx Lib "advapi32.dll" Alias "RegCreateKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal Reserved As Integer, ByVal lpClass As String, ByVal dwOptions As Integer, ByVal samDesired As Integer, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As Integer, ByRef lpdwDisposition As Integer) As Integer
-    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByRef lpData As Object, ByVal cbData As Integer) As Integer
+    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal Reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
     Private Declare Function RegDeleteKey Lib "advapi32.dll" Alias "RegDeleteKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String) As Integer
     Private Declare Function RegEnumKey Lib "advapi32.dll" Alias "RegEnumKeyA" (ByVal hKey As Integer, ByVal dwIndex As Integer, ByVal lpName As String, ByVal cbName As Integer) As Integer
     Private Declare Function RegQueryValueEx Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByRef lpData As Object, ByRef lpcbData As Integer) As Integer
@@ -362,15 +363,17 @@ ErrHandler:
                 Dim sleepResponse As MsgBoxResult
                 sleepResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
                 If sleepResponse = MsgBoxResult.Retry Then
-                    FreeLibrary(hLibModule)
                     RetValue = GetExitCodeThread(hThread, RetValue)
-                    ExitThread(RetValue)
+                    TerminateThread(hThread, RetValue)
+                    CloseHandle(hThread)
+                    FreeLibrary(hLibModule)
                     ProcessCompletedSuccessFully = True
                     RegisterUnRegisterActiveXComponent(ActiveXFileName, ProcedureName)
                 Else
-                    FreeLibrary(hLibModule)
                     RetValue = GetExitCodeThread(hThread, RetValue)
-                    ExitThread(RetValue)
+                    TerminateThread(hThread, RetValue)
+                    CloseHandle(hThread)
+                    FreeLibrary(hLibModule)
                     ProcessCompletedSuccessFully = True
                 End If
             End If
@@ -468,21 +471,23 @@ ErrHandler:
             RetValue = WaitForSingleObject(pinfo.hProcess, 20000)
             If RetValue = 0 Then
                 CloseHandle(pinfo.hProcess)
-                FreeLibrary(pinfo.hProcess)
+                CloseHandle(pinfo.hThread)
                 ProcessCompletedSuccessFully = True
             Else
                 Dim sleepResponse As MsgBoxResult
                 sleepResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
                 If sleepResponse = MsgBoxResult.Retry Then
-                    FreeLibrary(pinfo.hProcess)
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
-                    ExitProcess(RetValue)
+                    TerminateProcess(pinfo.hProcess, RetValue)
+                    CloseHandle(pinfo.hProcess)
+                    CloseHandle(pinfo.hThread)
                     ProcessCompletedSuccessFully = True
                     RegisterVBL(FilePath)
                 Else
-                    FreeLibrary(pinfo.hProcess)
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
-                    ExitProcess(RetValue)
+                    TerminateProcess(pinfo.hProcess, RetValue)
+                    CloseHandle(pinfo.hProcess)
+                    CloseHandle(pinfo.hThread)
                     ProcessCompletedSuccessFully = True
                 End If
             End If
@@ -530,6 +535,7 @@ ErrHandler:
                 SetKeyValue(KeyId, "", RowKeyValue)
             End If
         End While
+        VBLReader.Close()
         Exit Sub
 ErrHandler:
         ShowError(Err, "RegisterVBLAdvanced")
@@ -574,7 +580,7 @@ ErrHandler:
             RetValue = WaitForSingleObject(pinfo.hProcess, 20000)
             If RetValue = 0 Then
                 CloseHandle(pinfo.hProcess)
-                FreeLibrary(pinfo.hProcess)
+                CloseHandle(pinfo.hThread)
                 ProcessCompletedSuccessFully = True
             Else
                 Dim sleepResponse As MsgBoxResult
@@ -584,15 +590,17 @@ ErrHandler:
                     sleepResponse = MsgBox("Timeout nella deregistrazione del file " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
                 End If
                 If sleepResponse = MsgBoxResult.Retry Then
-                    FreeLibrary(pinfo.hProcess)
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
-                    ExitProcess(RetValue)
+                    TerminateProcess(pinfo.hProcess, RetValue)
+                    CloseHandle(pinfo.hProcess)
+                    CloseHandle(pinfo.hThread)
                     ProcessCompletedSuccessFully = True
                     RegisterActiveXEXE(FilePath, RegUnreg)
                 Else
-                    FreeLibrary(pinfo.hProcess)
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
-                    ExitProcess(RetValue)
+                    TerminateProcess(pinfo.hProcess, RetValue)
+                    CloseHandle(pinfo.hProcess)
+                    CloseHandle(pinfo.hThread)
                     ProcessCompletedSuccessFully = True
                 End If
             End If
@@ -605,9 +613,8 @@ ErrHandler:
 
     Public Function SystemDirectory()
         On Error GoTo ErrHandler
-        Dim sBuffer As String
-        GetSystemDirectory(sBuffer, 255)
-        SystemDirectory = Trim(sBuffer)
+        Dim sBuffer As String = Space(255)
+        SystemDirectory = Left(sBuffer, GetSystemDirectory(sBuffer, 255))
         Exit Function
 ErrHandler:
         ShowError(Err, "SystemDirectory")
@@ -802,12 +809,14 @@ ErrHandler:
         ' With no release row of this type the server counts as "00.00.00". If the workstation row
         ' is also missing, "00.00.00" < "00.00.00" is false and no upgrade is offered.
         If Not RDR.Read Then
-            Return "00.00.00"
+            GetServerVersion = "00.00.00"
         Else
             ' Only the first row is read. If several rows have FW97_FLGTIPO = 1, which one is used
             ' depends on the order the server returns them in.
-            Return RDR("FW97_VERSIONE")
+            GetServerVersion = RDR("FW97_VERSIONE")
         End If
+        RDR.Close()
+        Exit Function
 ErrHandler:
         ShowError(Err, "IsUpgradable")
     End Function
@@ -860,6 +869,7 @@ ErrHandler:
             ReadVersion = "00.00.00"
         End If
 
+        mRST.Close()
         mRST = Nothing
 
         ' Se c'è stato un errore ripuliamo la variabile "err" altrimenti chi
@@ -1055,7 +1065,7 @@ ErrHandler:
         Return OpenKey
 
 ErrHandler:
-        CreateKeyPath = ""
+        CreateKeyPath = 0
         ShowError(Err, "CreatePath")
     End Function
 
@@ -1232,7 +1242,7 @@ ErrHandler:
         Dim FileOrigine, FileDest As String
         On Error GoTo ErrHandler
         If Not Directory.Exists(WindowsDirectory()) Then
-            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta." & MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta.", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
             Exit Sub
         End If
         ' The presence of the OCX is the only check; when it exists, the three DLLs are not copied
@@ -1332,7 +1342,6 @@ ErrHandler:
             End Select
         Loop
         CloseHandle(lProcessId)
-        CloseHandle(intTaskID)
         Application.DoEvents()
         ' The value returned is the last wait status, not the exit code of the process: 0 when it
         ' ended, -1 when the wait failed.
@@ -1365,7 +1374,7 @@ ErrHandler:
         Try
             ' A separate AppDomain is used so that the loaded assembly can be unloaded afterwards.
             Dim executorDomain As AppDomain = AppDomain.CreateDomain("Executor")
-            Dim asm As Reflection.Assembly = executorDomain.Load(pfile)
+            Dim asm As Reflection.Assembly = executorDomain.Load(Reflection.AssemblyName.GetAssemblyName(pfile))
 
             Dim Regsrv As New RegistrationServices
             Dim ires As Boolean = Regsrv.UnregisterAssembly(asm)

@@ -19,8 +19,8 @@ Module MDLFW_CONNECTION
         Dim TypeMsgBox As MsgBoxStyle
         Dim IsMsg As Boolean
 
-        ' A new connection is built only when none is held; an existing one is left as it is and
-        ' nothing is opened here.
+        ' A new connection is built only when none is held; an existing one is left as it is, and
+        ' the function answers True for it.
         If Gcon_Connect Is Nothing Then
             Dim StrConnect As String
 
@@ -39,6 +39,8 @@ Module MDLFW_CONNECTION
                 Gcon_Connect.Open()
                 OpenConnection = True
             End If
+        Else
+            OpenConnection = True
         End If
 
         ' IsMsg is set only on the empty-string path; a successful open never shows a box.
@@ -49,6 +51,7 @@ Module MDLFW_CONNECTION
         Exit Function
 err_open:
         OpenConnection = False
+        Gcon_Connect = Nothing
         If withErrorMessage Then
             MsgBox("Impossibile connettersi al server selezionato." & _
                    "Errore: Numero: " & Err.Number & _
@@ -117,6 +120,7 @@ err_open:
         CloseConnection()
         Return DefaultDataPath
 errore:
+        CloseConnection()
         Return ""
     End Function
 
@@ -159,12 +163,15 @@ errore:
         ' errore and returns False.
         bolReturn = dr.Read()
 
+        dr.Close()
         dr = Nothing
+        Conn.Close()
         Conn = Nothing
         Return bolReturn
 
 
 errore:
+        If Not Conn Is Nothing Then Conn.Close()
         Return False
     End Function
 

@@ -6,7 +6,7 @@
  *    StringBuilder buffer as UTF-16; the file is read and written as UTF-8 and its path is taken
  *    as Windows does, with backslashes and in any case;
  *  - CreateProcessA (command line run through /bin/sh), WaitForSingleObject, GetExitCodeProcess,
- *    CloseHandle: the process handle is the child's pid;
+ *    TerminateProcess, CloseHandle: the process handle is the child's pid;
  *  - LoadLibraryA, GetProcAddress, FreeLibrary: dlopen/dlsym, so a Windows DLL, which cannot
  *    load here, gives 0 as any file that cannot be loaded.
  */
@@ -296,6 +296,16 @@ int32_t GetExitCodeProcess(int32_t handle, int32_t *code)
     int i = slot(handle);
     if (i < 0) return 0;
     if (code) *code = reap(i, WNOHANG) ? procs[i].code : 259; /* STILL_ACTIVE */
+    return 1;
+}
+
+int32_t TerminateProcess(int32_t handle, int32_t code)
+{
+    int i = slot(handle);
+    if (i < 0 || reap(i, WNOHANG)) return 0;
+    kill(procs[i].pid, SIGKILL);
+    reap(i, 0);
+    procs[i].code = code;
     return 1;
 }
 
