@@ -147,5 +147,6 @@ public class ClsIvawsTests : IClassFixture<StandIn>
         var xd = ws.ConvertStringToXMLDocument("<root><p id=\"a\">uno</p><p id=\"b\">due</p></root>");
         Assert.Equal("<serialize><p id=\"b\">due</p></serialize>", ws.SearchNode(xd, "//p[@id='b']").OuterXml);
         Assert.Equal("<serialize></serialize>", ws.SearchNode(xd, "//q").OuterXml);
+        Assert.Equal("<serialize><p id=\"a\">uno</p><p id=\"b\">due</p></serialize>", ws.SearchNode(xd, "//p").OuterXml);
     }
 }

@@ -2,6 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
+Imports System.Threading.Tasks
 
 ''' <summary>
 ''' The connection, database list and database update against the SQL Server and sqlcmd
@@ -66,11 +67,19 @@ Public Class DatabaseTests
         Assert.True(TestConnessione(False))
         SaPassword = "sbagliata"
         Assert.False(TestConnessione(False))
+        ' A failed open leaves no connection behind, and a held one answers True.
+        Assert.False(OpenConnection(False))
         SaPassword = "Segreta.1"
+        Assert.True(OpenConnection(False))
+        Assert.True(OpenConnection(False))
+        CloseConnection()
 
         Assert.True(IsTMSdatabase("GAMMA"))
         Assert.False(IsTMSdatabase("ALTRO"))
-        Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, "GAMMA", SaLogin, SaPassword)))
+        ' ReadVersion closes its reader, so the same connection serves a second read.
+        Dim gamma As SqlConnection = OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, "GAMMA", SaLogin, SaPassword)
+        Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", gamma))
+        Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", gamma))
         Assert.Equal("00.00.00", ReadVersion(SaWorkstation, "NOVER", OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, "NOVER", SaLogin, SaPassword)))
 
         Dim count = GetType(FRM_SETUP).GetMethod("CaricaDatabase", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Frm, Nothing)
@@ -80,7 +89,11 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub ScriptsUpdateTheDatabase()
-        Dim rst As DataTable = Engine.GetRstScript()
+        ' A script name longer than the table's 100 characters is left out; the read goes on.
+        WriteScript(Path.Combine("ZLUNGO", New String("x"c, 101) & ".sql"), "PRINT 'lungo'")
+        Dim reading = Task.Run(Function() Engine.GetRstScript())
+        Assert.True(reading.Wait(30000))
+        Dim rst As DataTable = reading.Result
         Assert.Equal(New String() {"FRAMEWORK/001_impostazioni.sql/", "FRAMEWORK/002_riempi.sql/", "FRAMEWORK/003_conta.sql/", "CONT/010_cont.sql/R0702"}, rst.Rows.Cast(Of DataRow)().Select(Function(r) r("FW96_MODULO") & "/" & r("FW96_NOMEFILE") & "/" & r("RELEASE")))
 
         Frm.Txt_ErrScript.Text = ""

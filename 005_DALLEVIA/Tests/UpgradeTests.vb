@@ -43,7 +43,7 @@ Public Class UpgradeTests
         Dim src As String = Path.Combine(Root, "media", "build " & Name, "SolraDex Software", "Gamma Enterprise")
         Directory.CreateDirectory(Path.Combine(src, "FRAMEWORK", "EXE"))
         Using zip As New ZipFile()
-            For Each entry In New String() {"Nuovo.dll", "Fermo.txt", "Cambiato.txt", "Startup.ini"}
+            For Each entry In New String() {"Nuovo.dll", "Fermo.txt", "Cambiato.txt", "Ora.txt", "Startup.ini"}
                 zip.AddEntry(entry, "da " & Name).LastModified = Stamp
             Next
             zip.Save(Path.Combine(src, "FRAMEWORK", "EXE", "FRAMEWORK_EXE.zip"))
@@ -83,6 +83,8 @@ Public Class UpgradeTests
         Assert.True(check("07.01.00.0045", "0000000100"))
         Assert.False(check("06.09.00.0001", "0000000100"))
         Assert.False(check("07.03.00.0001", "0000000100"))
+        ' An installed ini without the version gives an empty one: below the minimum.
+        Assert.False(check("", "0000000100"))
         ' Same version as the minimum: the build decides.
         Assert.True(check("07.00.00.0001", "0000000050"))
         Assert.False(check("07.00.00.0001", "0000000049"))
@@ -108,6 +110,7 @@ Public Class UpgradeTests
         Dim exe As String = Path.Combine(Inst, "FRAMEWORK", "EXE")
         WriteFile(Path.Combine(exe, "Fermo.txt"), "locale", Stamp)
         WriteFile(Path.Combine(exe, "Cambiato.txt"), "locale", Stamp.AddDays(-3))
+        WriteFile(Path.Combine(exe, "Ora.txt"), "locale", Stamp.AddHours(-2))
         WriteFile(Path.Combine(exe, "Startup.ini"), "locale", Stamp.AddDays(-3))
 
         Engine.UpgradeModulo(src, "Framework")
@@ -115,6 +118,7 @@ Public Class UpgradeTests
         Assert.Equal("da 0000000100", File.ReadAllText(Path.Combine(exe, "Nuovo.dll")))
         Assert.Equal("locale", File.ReadAllText(Path.Combine(exe, "Fermo.txt")))
         Assert.Equal("da 0000000100", File.ReadAllText(Path.Combine(exe, "Cambiato.txt")))
+        Assert.Equal("da 0000000100", File.ReadAllText(Path.Combine(exe, "Ora.txt")))
         Assert.Equal("locale", File.ReadAllText(Path.Combine(exe, "Startup.ini")))
         Assert.False(ErroriInstallazione)
     End Sub

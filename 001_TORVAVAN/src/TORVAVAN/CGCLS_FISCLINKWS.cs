@@ -613,7 +613,7 @@ namespace TORVAVAN
                 client.AddDefaultHeader("Authorization", "Bearer " + objAuth.securityToken);
             }
 
-            client.AddDefaultHeader("User-Agent", "TSEnteprise");
+            client.AddDefaultHeader("User-Agent", "TSEnterprise");
             // X-User-ID is added twice, first as Username and then as objAuth.id. Both values are
             // sent unless they are equal.
             client.AddDefaultHeader("X-User-ID", Username);

@@ -52,8 +52,11 @@ namespace TORVAVAN
             System.Exception exception = null;
             if (!string.IsNullOrEmpty(response.Content))
             { 
-                Error err = Error.FromJson(response.Content);
-                exception = new System.Exception(err.GetCompleteErrorMessage());
+                Error err = null;
+                try { err = Error.FromJson(response.Content); } catch (System.Exception) { }
+                // A body that is not the JSON error reply, such as a gateway's text or HTML page,
+                // is passed on as it is.
+                exception = new System.Exception(err != null ? err.GetCompleteErrorMessage() : response.Content);
             }
             else if (response.ErrorException!=null)
             {

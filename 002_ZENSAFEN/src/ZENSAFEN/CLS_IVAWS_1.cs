@@ -111,8 +111,6 @@ namespace ZENSAFEN
                 foreach (XmlNode ParamNode in IntegrationConfigNodeList)
                 {
                     XmlText xd = xd2.CreateTextNode("");
-                    // Reloading the root on each pass keeps only the last matched node.
-                    xd2.LoadXml("<serialize></serialize>");
                     Console.Write(ParamNode.Value);
                     XmlNode ParamNode2 = xd2.ImportNode(ParamNode, true);
                     xd2.DocumentElement.AppendChild(ParamNode2);
@@ -123,8 +121,9 @@ namespace ZENSAFEN
             return xd2;
         }
         /// <summary>
-        /// Replaces the first element named param_name under an itwo element with an empty one,
-        /// after a comment holding the name. Returns an empty string on any error.
+        /// Replaces the first element named param_name, in the document that holds an itwo
+        /// element, with an empty one after a comment holding the name, wherever it stands.
+        /// Returns an empty string on any error.
         /// </summary>
         public string ConvertXmlDocumentToString(XmlDocument XD, string param_name)
         {
@@ -146,9 +145,9 @@ namespace ZENSAFEN
                         {
                             // Inserting the comment and the new element before removing the old
                             // node keeps both anchored at its position.
-                            nodeInput.InsertBefore(com, nodeParam);
-                            nodeInput.InsertAfter(newNode, nodeParam);
-                            nodeInput.RemoveChild(nodeParam);
+                            nodeParam.ParentNode.InsertBefore(com, nodeParam);
+                            nodeParam.ParentNode.InsertAfter(newNode, nodeParam);
+                            nodeParam.ParentNode.RemoveChild(nodeParam);
                         }
                     }
                 }

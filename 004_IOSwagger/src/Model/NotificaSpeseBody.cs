@@ -117,6 +117,7 @@ namespace IO.Swagger.Model
                 (
                     this.NotificaNotaSpese == other.NotificaNotaSpese ||
                     this.NotificaNotaSpese != null &&
+                    other.NotificaNotaSpese != null &&
                     this.NotificaNotaSpese.SequenceEqual(other.NotificaNotaSpese)
                 );
         }
@@ -129,14 +130,15 @@ namespace IO.Swagger.Model
         {
             unchecked // Overflow is fine, just wrap
             {
-                // Seed 41, multiplied by 59 and offset by each non-null field's hash. With
-                // IdCompany = 3 and no list: 41 * 59 + 3 = 2422.
+                // Seed 41, multiplied by 59 and offset by each non-null field's hash; the list
+                // counts by its length, so equal lists hash alike. With IdCompany = 3 and no
+                // list: 41 * 59 + 3 = 2422.
                 int hash = 41;
                 // Suitable nullity checks etc, of course :)
                     if (this.IdCompany != null)
                     hash = hash * 59 + this.IdCompany.GetHashCode();
                     if (this.NotificaNotaSpese != null)
-                    hash = hash * 59 + this.NotificaNotaSpese.GetHashCode();
+                    hash = hash * 59 + this.NotificaNotaSpese.Count;
                 return hash;
             }
         }

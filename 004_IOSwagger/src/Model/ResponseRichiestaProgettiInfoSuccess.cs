@@ -97,12 +97,12 @@ namespace IO.Swagger.Model
         {
             unchecked // Overflow is fine, just wrap
             {
-                // With no list the hash stays 41; otherwise it is 41 * 59 plus the list's hash,
-                // wrapping on overflow.
+                // With no list the hash stays 41; otherwise it is 41 * 59 plus the list's length,
+                // so equal lists hash alike.
                 int hash = 41;
                 // Suitable nullity checks etc, of course :)
                 if (this.ProgettiRisposta != null)
-                    hash = hash * 59 + this.ProgettiRisposta.GetHashCode();
+                    hash = hash * 59 + this.ProgettiRisposta.Count;
                 return hash;
             }
         }

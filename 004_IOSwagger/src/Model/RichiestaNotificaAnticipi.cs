@@ -112,13 +112,13 @@ namespace IO.Swagger.Model
             unchecked // Overflow is fine, just wrap
             {
                 // With neither field set the hash is 41. Each non-null field folds in as hash * 59
-                // plus its hash.
+                // plus its hash; the list folds in its length, so equal lists hash alike.
                 int hash = 41;
                 // Suitable nullity checks etc, of course :)
                 if (this.IdCompany != null)
                     hash = hash * 59 + this.IdCompany.GetHashCode();
                 if (this.NotificaAnticipi != null)
-                    hash = hash * 59 + this.NotificaAnticipi.GetHashCode();
+                    hash = hash * 59 + this.NotificaAnticipi.Count;
                 return hash;
             }
         }
