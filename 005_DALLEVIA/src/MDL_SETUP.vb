@@ -1372,9 +1372,10 @@ ErrHandler:
 
     Public Function DllUnregisterServer(ByVal pfile As String) As Boolean
         Try
-            ' A separate AppDomain is used so that the loaded assembly can be unloaded afterwards.
+            ' The assembly is loaded from its file path, as in DllRegisterServer, so it stays loaded
+            ' in this AppDomain; the Executor domain is created and unloaded around the call.
             Dim executorDomain As AppDomain = AppDomain.CreateDomain("Executor")
-            Dim asm As Reflection.Assembly = executorDomain.Load(Reflection.AssemblyName.GetAssemblyName(pfile))
+            Dim asm As Reflection.Assembly = System.Reflection.Assembly.LoadFrom(pfile)
 
             Dim Regsrv As New RegistrationServices
             Dim ires As Boolean = Regsrv.UnregisterAssembly(asm)
