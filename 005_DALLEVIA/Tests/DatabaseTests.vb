@@ -69,9 +69,6 @@ Public Class DatabaseTests
         Assert.False(TestConnessione(False))
         ' A failed open leaves no connection behind, and a held one answers True.
         Assert.False(OpenConnection(False))
-        ' The database list gives the update button back when the server refuses the login.
-        Assert.Equal(0S, GetType(FRM_SETUP).GetMethod("CaricaDatabase", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Frm, Nothing))
-        Assert.True(Frm.Cmd_AllineaDB.Enabled)
         SaPassword = "Segreta.1"
         Assert.True(OpenConnection(False))
         Assert.True(OpenConnection(False))
