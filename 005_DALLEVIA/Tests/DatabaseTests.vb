@@ -76,9 +76,12 @@ Public Class DatabaseTests
 
         Assert.True(IsTMSdatabase("GAMMA"))
         Assert.False(IsTMSdatabase("ALTRO"))
-        ' ReadVersion closes its reader, so the same connection serves a second read.
+        ' ReadVersion and GetServerVersion close their readers, so the same connection serves the next read.
+        Sql("GAMMA", "CREATE TABLE FW97_RELEASE (FW97_FLGTIPO int, FW97_VERSIONE varchar(20)); INSERT INTO FW97_RELEASE VALUES (1, '07.00.00')")
         Dim gamma As SqlConnection = OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, "GAMMA", SaLogin, SaPassword)
         Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", gamma))
+        Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", gamma))
+        Assert.Equal("07.00.00", GetServerVersion(gamma))
         Assert.Equal("07.01.00", ReadVersion(SaWorkstation, "GAMMA", gamma))
         Assert.Equal("00.00.00", ReadVersion(SaWorkstation, "NOVER", OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, "NOVER", SaLogin, SaPassword)))
 
