@@ -8,14 +8,14 @@ using TORVAVAN;
 
 class Program
 {
-    static int Main(string[] a)
+    static int Main(string[] args)
     {
-        if (a.Length < 7) { Console.WriteLine("usage: user password endpoint_login endpoint_regV3 endpoint_fisclink login|upload|state args..."); return 2; }
-        var ws = new CGCLS_FISCLINKWS { Username = a[0], Password = a[1], Endpoint_login = a[2], Endpoint_regV3 = a[3], Endpoint_FisclinkWS = a[4] };
-        string job = a[5];
-        var req = new LoginRequestDTO { aziendaId = job == "upload" ? a[9] : a[6] };
+        if (args.Length < 7) { Console.WriteLine("usage: user password endpoint_login endpoint_regV3 endpoint_fisclink login|upload|state args..."); return 2; }
+        var ws = new CGCLS_FISCLINKWS { Username = args[0], Password = args[1], Endpoint_login = args[2], Endpoint_regV3 = args[3], Endpoint_FisclinkWS = args[4] };
+        string job = args[5];
+        var req = new LoginRequestDTO { aziendaId = job == "upload" ? args[9] : args[6] };
         var resp = new LoginResponseDTO();
-        if (job == "login" && a.Length > 7) resp.agyoId = a[7];
+        if (job == "login" && args.Length > 7) resp.agyoId = args[7];
         string error = "";
         ws.Login(ref req, ref resp, ref error);
         Console.WriteLine("login: error='{0}' token={1} accessToken={2} refreshToken={3} agyoId={4}", error, resp.token, resp.accessToken, resp.refreshToken, resp.agyoId);
@@ -26,8 +26,8 @@ class Program
             {
                 var fc = new FiscalCommunicationDTO
                 {
-                    fileName = Path.GetFileName(a[6]), fileContent = Convert.ToBase64String(File.ReadAllBytes(a[6])),
-                    transmitterId = a[7], senderId = a[8], companyFiscalCode = a[9], signatoryFiscalCode = a[10], signatoryPin = a[11]
+                    fileName = Path.GetFileName(args[6]), fileContent = Convert.ToBase64String(File.ReadAllBytes(args[6])),
+                    transmitterId = args[7], senderId = args[8], companyFiscalCode = args[9], signatoryFiscalCode = args[10], signatoryPin = args[11]
                 };
                 var up = new FiscalCommunicationUploadResponseDTO();
                 ws.FiscalLink_UploadRequest(fc, ref up);
@@ -36,7 +36,7 @@ class Program
             else if (job == "state")
             {
                 var st = new FiscalCommunicationStateResponseDTO();
-                ws.FiscalLink_CheckStateRequest(a[7], ref st);
+                ws.FiscalLink_CheckStateRequest(args[7], ref st);
                 Console.WriteLine("state: Hubid={0} SdiId={1} Stato={2} Tipo={3} Anno={4} Periodo={5} CodiceFiscale={6} FileName={7} Sender={8} Transmitter={9} IsError={10} Message={11}",
                     st.Hubid, st.SdiId, st.Stato, st.Tipo, st.Anno, st.Periodo, st.CodiceFiscale, st.FileName, st.Sender, st.Transmitter, st.IsError, st.Message);
             }

@@ -79,9 +79,7 @@ namespace TORVAVAN
         public string DecodeBase64(string value)
         {
             var valueBytes = System.Convert.FromBase64String(value);
-            var decoded = System.Text.Encoding.UTF8.GetString(valueBytes, 0, valueBytes.Length);
-
-            return decoded;
+            return System.Text.Encoding.UTF8.GetString(valueBytes, 0, valueBytes.Length);
         }
 
         /// <summary>
@@ -91,12 +89,10 @@ namespace TORVAVAN
         /// </summary>
         public string DeCompress(string compressedString)
         {
-            byte[] bytescomp = System.Convert.FromBase64String(compressedString);
+            byte[] compressedBytes = System.Convert.FromBase64String(compressedString);
 
-            InflaterInputStream gzipipis = new InflaterInputStream(new MemoryStream(bytescomp));
-            var stomemory = new StreamReader(gzipipis).ReadToEnd();
-
-            return stomemory;
+            InflaterInputStream inflater = new InflaterInputStream(new MemoryStream(compressedBytes));
+            return new StreamReader(inflater).ReadToEnd();
         }
 
         public static string GetCurrentMethod([CallerMemberName] string caller = null)
@@ -106,12 +102,11 @@ namespace TORVAVAN
 
         public byte[] base64Bynary(byte[] file)
         {
-            byte[] filebyte = file;
-            char[] result1 = Convert.ToBase64String(filebyte).ToCharArray();
-            byte[] resultbyte = new byte[result1.Length];
-            for (int i = 0; i < result1.Length; i++)
+            char[] base64Chars = Convert.ToBase64String(file).ToCharArray();
+            byte[] resultbyte = new byte[base64Chars.Length];
+            for (int i = 0; i < base64Chars.Length; i++)
             {
-                resultbyte[i] = (byte)result1[i];
+                resultbyte[i] = (byte)base64Chars[i];
             }
 
             return resultbyte;
@@ -205,8 +200,6 @@ namespace TORVAVAN
                     }
 
                 }
-                var client = endpoint_login;
-
                 // An empty id is replaced by a new GUID. A null id is not empty, so it is kept as
                 // null and later sent as a null header value.
                 objReq.idCorrelation = ReqObj.idCorrelation == "" ? System.Guid.NewGuid().ToString() : ReqObj.idCorrelation;
@@ -216,64 +209,58 @@ namespace TORVAVAN
                 // process.
                 ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
 
-                var clHomeLogin = new RestClient(client) { Proxy = proxy };
+                var loginClient = new RestClient(endpoint_login) { Proxy = proxy };
 
                 // No token exists yet, so these default headers go out without Authorization. The
                 // objAuth values are still the ones from any earlier login.
-                AddDefaultHeaderParameters(clHomeLogin, "application/json", false);
+                AddDefaultHeaderParameters(loginClient, "application/json", false);
 
                 // ottengo il nonce
-                var requestLog = new RestRequest("/v2/nonces", Method.POST);
-                requestLog.RequestFormat = DataFormat.Json;
-                requestLog.AddJsonBody(new { id = Username });
+                var request = new RestRequest("/v2/nonces", Method.POST);
+                request.RequestFormat = DataFormat.Json;
+                request.AddJsonBody(new { id = Username });
 
-                IRestResponse responseLogin = clHomeLogin.Execute(requestLog);
+                IRestResponse response = loginClient.Execute(request);
 
-                if (responseLogin.StatusCode != HttpStatusCode.OK)
+                if (response.StatusCode != HttpStatusCode.OK)
                 {
                     string msgerr = "Si è verificato un errore, i parametri utilizzati non sono corretti ";
-                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' => '{1}'", responseLogin.StatusCode, msgerr));
+                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' => '{1}'", response.StatusCode, msgerr));
 
                     throw new Exception(msgerr);
                 }
 
-                var ResponseContentLogin = responseLogin.Content;
-
                 // The JSON text is encoded as UTF-16LE. DataContractJsonSerializer detects the
                 // encoding from the bytes, so this round trip keeps the characters intact.
-                var stream1 = new MemoryStream(Encoding.Unicode.GetBytes(ResponseContentLogin));
+                var stream = new MemoryStream(Encoding.Unicode.GetBytes(response.Content));
 
-                var serializer1 = new DataContractJsonSerializer(typeof(NonceObject));
-                NonceObject oNonceResponse;
-                oNonceResponse = (NonceObject)serializer1.ReadObject(stream1);
+                var nonceSerializer = new DataContractJsonSerializer(typeof(NonceObject));
+                NonceObject oNonceResponse = (NonceObject)nonceSerializer.ReadObject(stream);
 
                 // The digest is sha256( sha256(lower(user)+lower(pwd)) + nonce ). Both values are
                 // lowercased, so the password check ignores case. The nonce is appended to the
                 // inner hex digest.
-                string tmphash = getHashSha256(getHashSha256(Username.ToLower() + Password.ToLower()) + oNonceResponse.nonce);
+                string digest = getHashSha256(getHashSha256(Username.ToLower() + Password.ToLower()) + oNonceResponse.nonce);
 
                 // **** token v2 [start] ****
-                requestLog = new RestRequest("/v2/tokens", Method.POST);
-                requestLog.RequestFormat = DataFormat.Json;
-                requestLog.AddJsonBody(new { id = Username, digest = tmphash });
+                request = new RestRequest("/v2/tokens", Method.POST);
+                request.RequestFormat = DataFormat.Json;
+                request.AddJsonBody(new { id = Username, digest = digest });
 
-                responseLogin = clHomeLogin.Execute(requestLog);
+                response = loginClient.Execute(request);
 
-                if (responseLogin.StatusCode != HttpStatusCode.OK)
+                if (response.StatusCode != HttpStatusCode.OK)
                 {
                     string msgerr = "Si è verificato un errore nell'autenticazione";
-                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' => '{1}'", responseLogin.StatusCode, msgerr));
+                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' => '{1}'", response.StatusCode, msgerr));
 
                     throw new Exception(msgerr);
                 }
 
-                ResponseContentLogin = responseLogin.Content;
+                stream = new MemoryStream(Encoding.Unicode.GetBytes(response.Content));
 
-                stream1 = new MemoryStream(Encoding.Unicode.GetBytes(ResponseContentLogin));
-
-                var serializer = new DataContractJsonSerializer(typeof(TokenObject));
-                TokenObject token;
-                token = (TokenObject)serializer.ReadObject(stream1);
+                var tokenSerializer = new DataContractJsonSerializer(typeof(TokenObject));
+                TokenObject token = (TokenObject)tokenSerializer.ReadObject(stream);
 
 
                 // The v2 token must be stored in objAuth before getAccessTokenV3 runs, because
@@ -289,8 +276,6 @@ namespace TORVAVAN
 
                 ReqObj.versioneservizio = "1.0";
 
-                string token2 = SecurityToken;
-
                 string agyoid = RespObj.agyoId;
 
                 string accesstokenV3 = "";
@@ -300,7 +285,7 @@ namespace TORVAVAN
                 {
                     getAccessTokenV3(ref accesstokenV3, ref refreshtokenv3, ref error);
 
-                    RespObj.token = token2;
+                    RespObj.token = SecurityToken;
                     RespObj.accessToken = accesstokenV3;
                     RespObj.refreshToken = refreshtokenv3;
 
@@ -322,7 +307,7 @@ namespace TORVAVAN
             }
             catch (Exception e)
             {
-                error = e.Message.ToString();
+                error = e.Message;
                 logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + error);
             }
 
@@ -342,31 +327,27 @@ namespace TORVAVAN
                 refreshtoken = "";
 
                 ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
-                var client = endpoint_login;
 
-                var clHomeLogin = new RestClient(client) { Proxy = proxy };
+                var loginClient = new RestClient(endpoint_login) { Proxy = proxy };
 
-                AddDefaultHeaderParameters(clHomeLogin, "application/json");
+                AddDefaultHeaderParameters(loginClient, "application/json");
 
-               var requestLog = new RestRequest("/v3/tokens?type=expiring", Method.POST);
-                requestLog.RequestFormat = DataFormat.Json;
-                requestLog.AddJsonBody(new { securityToken = objAuth.securityToken });
+                var request = new RestRequest("/v3/tokens?type=expiring", Method.POST);
+                request.RequestFormat = DataFormat.Json;
+                request.AddJsonBody(new { securityToken = objAuth.securityToken });
 
-                IRestResponse responseLogin = clHomeLogin.Execute(requestLog);
+                IRestResponse response = loginClient.Execute(request);
 
-                if (responseLogin.StatusCode != HttpStatusCode.OK)
+                if (response.StatusCode != HttpStatusCode.OK)
                 {
-                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' ", responseLogin.StatusCode));
+                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + string.Format("Errore: '{0}' ", response.StatusCode));
                     throw new Exception("Errore: parametri utilizzati non corretti");
                 }
 
-                var ResponseContentLogin = responseLogin.Content;
-
-                var stream1 = new MemoryStream(Encoding.Unicode.GetBytes(ResponseContentLogin));
+                var stream = new MemoryStream(Encoding.Unicode.GetBytes(response.Content));
 
                 var serializer = new DataContractJsonSerializer(typeof(TokenObject));
-                TokenObject token;
-                token = (TokenObject)serializer.ReadObject(stream1);
+                TokenObject token = (TokenObject)serializer.ReadObject(stream);
 
                 accesstoken = token.accessToken;
                 refreshtoken = token.refreshToken;
@@ -398,37 +379,33 @@ namespace TORVAVAN
                     agyoID = "";
 
                     ServicePointManager.SecurityProtocol |= SecurityProtocolType.Tls12;
-                    var client = endpoint_regV3;
 
-                    var clHomeLogin = new RestClient(client) { Proxy = proxy };
+                    var registryClient = new RestClient(endpoint_regV3) { Proxy = proxy };
 
-                    AddDefaultHeaderParameters(clHomeLogin, "application/json", true);
+                    AddDefaultHeaderParameters(registryClient, "application/json", true);
 
-                    string azione = "/v3/items/";
-                    var requestLog = new RestRequest(azione, Method.GET);
-                    requestLog.RequestFormat = DataFormat.Json;
+                    var request = new RestRequest("/v3/items/", Method.GET);
+                    request.RequestFormat = DataFormat.Json;
 
-                    requestLog.AddQueryParameter("fulltext.classifiers", "COMPANY");
+                    request.AddQueryParameter("fulltext.classifiers", "COMPANY");
                     // The company is found by its tax id in region IT. Only the first item on page
                     // 0 is used, even when several match.
-                    requestLog.AddQueryParameter("identifier.taxId", aziendaId);
-                    requestLog.AddQueryParameter("identifier.taxRegion", "IT");
-                    requestLog.AddQueryParameter("packageType", "BASE");
-                    requestLog.AddQueryParameter("pagination.itemsPerPage", "20");
-                    requestLog.AddQueryParameter("pagination.pageNumber", "0");
+                    request.AddQueryParameter("identifier.taxId", aziendaId);
+                    request.AddQueryParameter("identifier.taxRegion", "IT");
+                    request.AddQueryParameter("packageType", "BASE");
+                    request.AddQueryParameter("pagination.itemsPerPage", "20");
+                    request.AddQueryParameter("pagination.pageNumber", "0");
 
-                    IRestResponse responseLogin = clHomeLogin.Execute(requestLog);
+                    IRestResponse response = registryClient.Execute(request);
 
-                    if (responseLogin.StatusCode != HttpStatusCode.OK)
+                    if (response.StatusCode != HttpStatusCode.OK)
                     {
-                        string msgerr = string.Format("Errore nella richiesta: '{0}' ", responseLogin.StatusCode);
+                        string msgerr = string.Format("Errore nella richiesta: '{0}' ", response.StatusCode);
 
                         throw new Exception(msgerr);
                     }
 
-                    var ResponseContentLogin = responseLogin.Content;
-
-                    Newtonsoft.Json.Linq.JObject json = Newtonsoft.Json.JsonConvert.DeserializeObject(ResponseContentLogin) as Newtonsoft.Json.Linq.JObject;
+                    Newtonsoft.Json.Linq.JObject json = Newtonsoft.Json.JsonConvert.DeserializeObject(response.Content) as Newtonsoft.Json.Linq.JObject;
 
 
                     // If "totalItems" is absent, the indexer returns null and the cast to Int32
@@ -450,7 +427,7 @@ namespace TORVAVAN
                 }
                 catch (Exception e)
                 {
-                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + e.Message.ToString());
+                    logger.Error(CGCLS_FISCLINKWS.GetCurrentMethod() + ": " + e.Message);
                     throw new Exception(e.Message);
                 }
             }
@@ -466,9 +443,7 @@ namespace TORVAVAN
             string logStr = "";
             try
             {
-                var client = endpoint_FisclinkWS;
-
-                clientFiscalCommunication = new RestClient(client) { Proxy = proxy };
+                clientFiscalCommunication = new RestClient(endpoint_FisclinkWS) { Proxy = proxy };
 
                 ServicePointManager.Expect100Continue = true;
                 // These are process-wide ServicePointManager settings. They affect every HTTP
@@ -533,8 +508,7 @@ namespace TORVAVAN
             {
                 var request = CreateFiscalCommunicationStateRestRequest(hubId);
 
-                var client = endpoint_FisclinkWS;
-                clientFiscalCommunication = new RestClient(client) { Proxy = proxy };
+                clientFiscalCommunication = new RestClient(endpoint_FisclinkWS) { Proxy = proxy };
 
                 var response = clientFiscalCommunication.Execute(request);
 

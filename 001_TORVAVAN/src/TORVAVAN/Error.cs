@@ -47,7 +47,7 @@ namespace TORVAVAN
         /// Order matters: a non-empty body wins over transport errors. If nothing applies, null is
         /// returned.
         /// </summary>
-        internal static Exception GetExeption (IRestResponse response)
+        internal static Exception GetException(IRestResponse response)
         {
             System.Exception exception = null;
             if (!string.IsNullOrEmpty(response.Content))
