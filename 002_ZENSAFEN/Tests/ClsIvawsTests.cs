@@ -12,10 +12,10 @@ public class ClsIvawsTests : IClassFixture<StandIn>
 
     private string Config(string secret, string text = "1")
     {
-        string b = web.Url;
-        return "<config><param id=\"TokenAuth\" Username=\"studio.bianchi\" Password=\"" + secret + "\" Endpoint_login=\"" + b + "/ivaws/oauth/token\"" +
-            " Endpoint_regV3=\"" + b + "\" Endpoint_accesstoken=\"" + b + "/ivaws/oauth/token\" Endpoint_IvaWS=\"" + b + "/ivaws\"" +
-            " Endpoint_CheckContract=\"" + b + "/ivaws/checkcontract\" Endpoint_VerificaAttivazione=\"" + b + "\" Endpoint_AttivazioneServizio=\"" + b + "\">" + text + "</param></config>";
+        string baseUrl = web.Url;
+        return "<config><param id=\"TokenAuth\" Username=\"studio.bianchi\" Password=\"" + secret + "\" Endpoint_login=\"" + baseUrl + "/ivaws/oauth/token\"" +
+            " Endpoint_regV3=\"" + baseUrl + "\" Endpoint_accesstoken=\"" + baseUrl + "/ivaws/oauth/token\" Endpoint_IvaWS=\"" + baseUrl + "/ivaws\"" +
+            " Endpoint_CheckContract=\"" + baseUrl + "/ivaws/checkcontract\" Endpoint_VerificaAttivazione=\"" + baseUrl + "\" Endpoint_AttivazioneServizio=\"" + baseUrl + "\">" + text + "</param></config>";
     }
 
     private CLS_IVAWS Client(string secret, out LoginResponseDTO login, out string error)

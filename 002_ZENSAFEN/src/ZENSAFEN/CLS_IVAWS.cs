@@ -68,24 +68,20 @@ namespace ZENSAFEN
                 // The text is Base64 of the compressed bytes; text that is not Base64 ends in the
                 // catch and is returned as it is.
                 MemoryStream input = new MemoryStream(Convert.FromBase64String(text));
-                MemoryStream output = new MemoryStream();
-                // Only inputCloned is disposed by the using block; input, output and outputStream
-                // are left to the garbage collector.
-                MemoryStream inputCloned = new MemoryStream(input.ToArray());
-
+                // Only input is disposed by the using block; outputStream is left to the garbage
+                // collector.
                 var outputStream = new MemoryStream();
 
                 // InflaterInputStream expects a zlib header, not raw deflate or gzip, so other
                 // formats end in the catch.
-                using (var inputStream = inputCloned)
+                using (var inputStream = input)
                 using (var decompressor = new ICSharpCode.SharpZipLib.Zip.Compression.Streams.InflaterInputStream(
                     inputStream))
                     decompressor.CopyTo(outputStream);
 
                 var decompressedData = outputStream.ToArray();
                 // The inflated bytes are read as UTF-8 text.
-                var actual = System.Text.Encoding.UTF8.GetString(decompressedData);
-                return actual;
+                return System.Text.Encoding.UTF8.GetString(decompressedData);
             }
             catch(Exception e)
             {

@@ -33,13 +33,6 @@ namespace ZENSAFEN
         /// </summary>
         public void Login(ref LoginRequestDTO ReqObj, ref LoginResponseDTO RespObj, ref string error)
         {
-            // This dictionary duplicates the form parameters added to the request below.
-            var PostString = new Dictionary<string, string>() {
-            {"client_id", this.Username},
-            {"client_secret", this.Password},
-            {"scope", "scivawscorete"},
-            {"grant_type", "client_credentials"}
-            };
             RestClient client = new RestClient(this.Endpoint_login);
             client.UserAgent = @"Mozilla / 5.0(Windows NT 10.0; Win64; x64)";
             var request = new RestRequest(Method.POST);

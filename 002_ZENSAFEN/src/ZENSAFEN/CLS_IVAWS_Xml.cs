@@ -22,7 +22,6 @@ namespace ZENSAFEN
 
             XmlDocument XD = new XmlDocument();
             XD.AppendChild(XD.CreateElement("Log"));
-            XmlNode log = XD.SelectSingleNode("Log");
         }
         /// <summary>
         /// Obj must be non-null and XmlSerializer-compatible (public type, parameterless
@@ -96,29 +95,27 @@ namespace ZENSAFEN
         /// </summary>
         public XmlDocument SearchNode(XmlDocument XD, string path)
         {
-            XmlDocument xd2 = new XmlDocument();
+            XmlDocument result = new XmlDocument();
             try
             {
 
-                xd2.LoadXml("<serialize></serialize>");
+                result.LoadXml("<serialize></serialize>");
 
 
-                XmlNodeList IntegrationConfigNodeList = XD.SelectNodes(path);
+                XmlNodeList nodes = XD.SelectNodes(path);
 
 
                 Console.Write("Nodes: ");
-                Console.WriteLine(IntegrationConfigNodeList.Count + "[" + IntegrationConfigNodeList[0].Value + "]");
-                foreach (XmlNode ParamNode in IntegrationConfigNodeList)
+                Console.WriteLine(nodes.Count + "[" + nodes[0].Value + "]");
+                foreach (XmlNode node in nodes)
                 {
-                    XmlText xd = xd2.CreateTextNode("");
-                    Console.Write(ParamNode.Value);
-                    XmlNode ParamNode2 = xd2.ImportNode(ParamNode, true);
-                    xd2.DocumentElement.AppendChild(ParamNode2);
+                    Console.Write(node.Value);
+                    result.DocumentElement.AppendChild(result.ImportNode(node, true));
                 }
             }
             catch
             { }
-            return xd2;
+            return result;
         }
         /// <summary>
         /// Replaces the first element named param_name, in the document that holds an itwo
@@ -133,7 +130,7 @@ namespace ZENSAFEN
                 StringWriter SW = new StringWriter();
                 XmlTextWriter XW = new XmlTextWriter(SW);
                 XW.Formatting = System.Xml.Formatting.Indented;
-                if ((param_name != ""))
+                if (param_name != "")
                 {
                     XmlNode nodeParam = XD.SelectSingleNode("//" + param_name);
                     if (nodeParam != null)
@@ -166,10 +163,7 @@ namespace ZENSAFEN
         /// </summary>
         public void saveRequestAndResponse(XmlDocument XD, string path, string name)
         {
-            if (Directory.Exists(path))
-            {
-            }
-            else
+            if (!Directory.Exists(path))
             {
                 try
                 {
@@ -179,7 +173,6 @@ namespace ZENSAFEN
                 {
                     Console.WriteLine("The process failed: {0}", ex.ToString());
                 }
-                finally { }
             }
             XD.Save(path + name);
         }
