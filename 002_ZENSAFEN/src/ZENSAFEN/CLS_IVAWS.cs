@@ -334,7 +334,7 @@ namespace ZENSAFEN
     public interface _WebInitResponseDTO
     {
         /// <summary>
-        /// The WebInitResponseDTO class declares Dialog as Object, not string[].
+        /// Declared string[] here and in WebInitResponseDTO, while _WebGetStatusResponseDTO has object.
         /// </summary>
         string[] Dialog { get; set; }
         string WebKill { get; set; }
