@@ -17,40 +17,40 @@ class Program
                 Console.WriteLine("  " + (item is int? ? "Id=" + item : string.Join(" ", item.GetType().GetProperties().Select(p => p.Name + "=" + p.GetValue(item, null)))));
     }
 
-    static int Main(string[] a)
+    static int Main(string[] args)
     {
-        if (a.Length < 5) { Console.WriteLine("usage: endpoint user password company call args..."); return 2; }
+        if (args.Length < 5) { Console.WriteLine("usage: endpoint user password company call args..."); return 2; }
         var client = new NotaSpeseClient();
-        var init = client.Initialize(a[0], a[1], a[2], int.Parse(a[3]));
+        var init = client.Initialize(args[0], args[1], args[2], int.Parse(args[3]));
         Print(init.Success, init.Message);
         if (!init.Success) return 1;
-        int company = a.Length > 5 ? int.Parse(a[5]) : 0;
-        switch (a[4])
+        int company = args.Length > 5 ? int.Parse(args[5]) : 0;
+        switch (args[4])
         {
             case "causali": { var r = client.RichiestaCausaliSpese(company); Print(r.Success, r.Message, r.CausaliSpesa); break; }
             case "collaboratori":
-                { var r = a.Length > 6 ? client.RichiestaCollaboratore(company, int.Parse(a[6])) : client.RichiestaCollaboratori(company); Print(r.Success, r.Message, r.Collaboratori); break; }
+                { var r = args.Length > 6 ? client.RichiestaCollaboratore(company, int.Parse(args[6])) : client.RichiestaCollaboratori(company); Print(r.Success, r.Message, r.Collaboratori); break; }
             case "anticipi":
-                { var r = a.Length > 6 ? client.RichiestaAnticipiCollaboratore(company, int.Parse(a[6])) : client.RichiestaAnticipi(company); Print(r.Success, r.Message, r.Anticipi); break; }
+                { var r = args.Length > 6 ? client.RichiestaAnticipiCollaboratore(company, int.Parse(args[6])) : client.RichiestaAnticipi(company); Print(r.Success, r.Message, r.Anticipi); break; }
             case "progetti": { var r = client.RichiestaProgetti(company); Print(r.Success, r.Message, r.Progetti); break; }
             case "notaspese":
-                { var r = a.Length > 8 ? client.RichiestaNotaSpeseCollaboratore(company, int.Parse(a[8]), a[6], a[7]) : client.RichiestaNotaSpese(company, a[6], a[7]); Print(r.Success, r.Message, r.NoteSpese); break; }
+                { var r = args.Length > 8 ? client.RichiestaNotaSpeseCollaboratore(company, int.Parse(args[8]), args[6], args[7]) : client.RichiestaNotaSpese(company, args[6], args[7]); Print(r.Success, r.Message, r.NoteSpese); break; }
             case "notificaanticipi":
                 {
                     var req = new NotificaAnticipiRequest();
-                    foreach (var p in a.Skip(6).Select(x => x.Split(':')))
+                    foreach (var p in args.Skip(6).Select(x => x.Split(':')))
                         req.AddNotificaAnticipo(new AnticipoNotifica { IdAnticipo = int.Parse(p[0]), Esito = int.Parse(p[1]) });
                     var r = client.NotificaAnticipi(company, req); Print(r.Success, r.Message, r.Results, r.Errors); break;
                 }
             case "notificanotaspese":
                 {
                     var req = new NotificaNotaSpeseRequest();
-                    foreach (var p in a.Skip(6).Select(x => x.Split(':')))
+                    foreach (var p in args.Skip(6).Select(x => x.Split(':')))
                         req.AddNotificaNotaSpese(new NotaSpeseNotifica { IdSpesa = int.Parse(p[0]), Esito = int.Parse(p[1]) });
                     var r = client.NotificaNotaSpese(company, req); Print(r.Success, r.Message, r.Results, r.Errors); break;
                 }
             case "companyid": { var r = client.GetCompanyIdFromCompanyCod(company); Print(r.Success, r.Message); Console.WriteLine("IdCompany=" + r.IdCompany); break; }
-            default: Console.WriteLine("unknown call " + a[4]); return 2;
+            default: Console.WriteLine("unknown call " + args[4]); return 2;
         }
         return 0;
     }

@@ -42,12 +42,10 @@ namespace ZENVIRIO
                 IO.Swagger.Model.AuthToken response = _client.AdminAuthLoginPost(request);
                 _token = response.Token;
 
-                InitializationResponse ret = new InitializationResponse(true, "Client initialized and authenticated.");                
-                return ret;
+                return new InitializationResponse(true, "Client initialized and authenticated.");
             }
             catch (Exception ex) {
-                InitializationResponse ret = new InitializationResponse(false, "Initialization failed: "+ex.Message);
-                return ret;
+                return new InitializationResponse(false, "Initialization failed: "+ex.Message);
             }                     
         }
 
@@ -57,8 +55,7 @@ namespace ZENVIRIO
         /// </summary>
         public IInitializationResponse InitializeFromDBConfig(string OLEConnectionString)
         {
-            InitializationResponse ret = new InitializationResponse(false, "Do not use this method, use Initialize method!");
-            return ret;
+            return new InitializationResponse(false, "Do not use this method, use Initialize method!");
         }
 
 
@@ -76,9 +73,7 @@ namespace ZENVIRIO
 
                 if (response.Code == 200)
                 {
-                    // This cast throws InvalidCastException if the generated model's list is not a
-                    // List; the catch then reports it as a failure.
-                    List<IO.Swagger.Model.CausaleSpesa> causali = (List<IO.Swagger.Model.CausaleSpesa>)response.Info.Success.CausaliSpesaRisposta;
+                    List<IO.Swagger.Model.CausaleSpesa> causali = response.Info.Success.CausaliSpesaRisposta;
                     List<CausaleSpesa> ret = new List<CausaleSpesa>();
 
                     foreach (IO.Swagger.Model.CausaleSpesa c in causali)
@@ -88,8 +83,7 @@ namespace ZENVIRIO
                         ret.Add(r);
                     }
 
-                    CausaliSpesaResponse res = new CausaliSpesaResponse(true, response.Description, ret);
-                    return res;
+                    return new CausaliSpesaResponse(true, response.Description, ret);
                 }
                 else
                 {
@@ -135,8 +129,7 @@ namespace ZENVIRIO
                         ret.Add(r);
                     }                    
 
-                    CollaboratoriResponse res = new CollaboratoriResponse(true, response.Description, ret);
-                    return res;
+                    return new CollaboratoriResponse(true, response.Description, ret);
                 }
                 else
                 {
@@ -178,8 +171,7 @@ namespace ZENVIRIO
                         ret.Add(r);
                     }
 
-                    AnticipiResponse res = new AnticipiResponse(true, response.Description, ret);
-                    return res;
+                    return new AnticipiResponse(true, response.Description, ret);
                 }
                 else
                 {
@@ -198,14 +190,14 @@ namespace ZENVIRIO
         {
             try
             {
-                List<IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi> l = new List<IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi>();
+                List<IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi> notifiche = new List<IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi>();
 
                 foreach(AnticipoNotifica n in req.NotificaAnticipi)
                 {
-                    l.Add(new IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi(IdAnticipo: n.IdAnticipo, Esito: n.Esito));
+                    notifiche.Add(new IO.Swagger.Model.RichiestaNotificaAnticipiNotificaAnticipi(IdAnticipo: n.IdAnticipo, Esito: n.Esito));
                 }
 
-                IO.Swagger.Model.RichiestaNotificaAnticipi request = new IO.Swagger.Model.RichiestaNotificaAnticipi(idcompany, l);
+                IO.Swagger.Model.RichiestaNotificaAnticipi request = new IO.Swagger.Model.RichiestaNotificaAnticipi(idcompany, notifiche);
                 IO.Swagger.Model.ResponseNotificaAnticipi response = _client.OeRequestDataIntegrationNotificaAnticipiJsonPost(_token, request);
 
                 // With code 200, Success is true even when every item sits in Error, so callers
@@ -213,21 +205,20 @@ namespace ZENVIRIO
                 if (response.Code == 200)
                 {
                     List<int?> good_anticipi = new List<int?>();
-                    foreach (IO.Swagger.Model.ResponseNotificaAnticipiInfoSuccess id in response.Info.Success)
+                    foreach (IO.Swagger.Model.ResponseNotificaAnticipiInfoSuccess success in response.Info.Success)
                     {
-                        good_anticipi.Add(id.IdAnticipo);
+                        good_anticipi.Add(success.IdAnticipo);
                     }
 
                     List<NotificaAnticipoError> bad_anticipi = new List<NotificaAnticipoError>();
-                    foreach (IO.Swagger.Model.ResponseNotificaAnticipiInfoErrors id in response.Info.Error)
+                    foreach (IO.Swagger.Model.ResponseNotificaAnticipiInfoErrors error in response.Info.Error)
                     {
-                        NotificaAnticipoError b = new NotificaAnticipoError();
-                        CopyFromSwaggerObject(id, b);
-                        bad_anticipi.Add(b);
+                        NotificaAnticipoError bad = new NotificaAnticipoError();
+                        CopyFromSwaggerObject(error, bad);
+                        bad_anticipi.Add(bad);
                     }
 
-                    NotificaAnticipiResponse res = new NotificaAnticipiResponse(true, response.Description, good_anticipi, bad_anticipi);
-                    return res;
+                    return new NotificaAnticipiResponse(true, response.Description, good_anticipi, bad_anticipi);
                 }
                 else
                 {
@@ -259,8 +250,7 @@ namespace ZENVIRIO
                         ret.Add(r);
                     }
 
-                    ProgettiResponse res = new ProgettiResponse(true, response.Description, ret);
-                    return res;
+                    return new ProgettiResponse(true, response.Description, ret);
                 }
                 else
                 {
@@ -315,8 +305,7 @@ namespace ZENVIRIO
                         ret.Add(r);
                     }
 
-                    NotaSpeseResponse res = new NotaSpeseResponse(true, response.Description, ret);
-                    return res;
+                    return new NotaSpeseResponse(true, response.Description, ret);
                 }
                 else
                 {
@@ -333,36 +322,34 @@ namespace ZENVIRIO
         {
             try
             {
-                List<IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese> l = new List<IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese>();
+                List<IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese> notifiche = new List<IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese>();
 
                 foreach(NotaSpeseNotifica n in req.NotificaNoteSpese)
                 {
-                    IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese spesa = new IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese(n.IdSpesa, n.Esito);
-                    l.Add(spesa);
+                    notifiche.Add(new IO.Swagger.Model.OerequestDataIntegrationnotificaNotaSpeseJsonNotificaNotaSpese(n.IdSpesa, n.Esito));
                 }
 
-                IO.Swagger.Model.NotificaSpeseBody request = new IO.Swagger.Model.NotificaSpeseBody(idcompany, l);
+                IO.Swagger.Model.NotificaSpeseBody request = new IO.Swagger.Model.NotificaSpeseBody(idcompany, notifiche);
 
                 IO.Swagger.Model.ResponseNotificaNotaSpese response = _client.OeRequestDataIntegrationNotificaNotaSpeseJsonPost(_token, request);
 
                 if (response.Code == 200)
                 {
                     List<int?> good_spese = new List<int?>();
-                    foreach (IO.Swagger.Model.ResponseNotificaNotaSpeseInfoSuccess id in response.Info.Success)
+                    foreach (IO.Swagger.Model.ResponseNotificaNotaSpeseInfoSuccess success in response.Info.Success)
                     {
-                        good_spese.Add(id.IdSpesa);
+                        good_spese.Add(success.IdSpesa);
                     }
 
                     List<NotificaNotaSpeseError> bad_spese = new List<NotificaNotaSpeseError>();
-                    foreach (IO.Swagger.Model.ResponseNotificaNotaSpeseInfoErrors id in response.Info.Error)
+                    foreach (IO.Swagger.Model.ResponseNotificaNotaSpeseInfoErrors error in response.Info.Error)
                     {
-                        NotificaNotaSpeseError b = new NotificaNotaSpeseError();
-                        CopyFromSwaggerObject(id, b);
-                        bad_spese.Add(b);
+                        NotificaNotaSpeseError bad = new NotificaNotaSpeseError();
+                        CopyFromSwaggerObject(error, bad);
+                        bad_spese.Add(bad);
                     }
 
-                    NotificaNotaSpeseResponse res = new NotificaNotaSpeseResponse(true, response.Description, good_spese, bad_spese);
-                    return res;
+                    return new NotificaNotaSpeseResponse(true, response.Description, good_spese, bad_spese);
                 }
                 else
                 {
@@ -393,17 +380,17 @@ namespace ZENVIRIO
         }
 
         /// <summary>
-        /// Copies by property name, matched on the destination type. Every public property of a
-        /// must exist on b with a compatible type, or GetProperty returns null or SetValue throws.
+        /// Copies by property name, matched on the destination type. Every public property of source
+        /// must exist on target with a compatible type, or GetProperty returns null or SetValue throws.
         /// A null source value (a nullable int from the model, say) into a non-nullable int target
         /// also throws.
         /// </summary>
-        private void CopyFromSwaggerObject(object a, object b)
+        private void CopyFromSwaggerObject(object source, object target)
         {
-            foreach (System.Reflection.PropertyInfo propName in a.GetType().GetProperties())
+            foreach (System.Reflection.PropertyInfo sourceProperty in source.GetType().GetProperties())
             {
-                System.Reflection.PropertyInfo x = b.GetType().GetProperty(propName.Name);
-                x.SetValue(b, propName.GetValue(a, null), null);
+                System.Reflection.PropertyInfo targetProperty = target.GetType().GetProperty(sourceProperty.Name);
+                targetProperty.SetValue(target, sourceProperty.GetValue(source, null), null);
             }
         }
     }
