@@ -812,7 +812,7 @@ ErrHandler:
     Private Sub UpgradeFileZip(ByVal FileOri As ZipEntry, ByVal DestinationDirectoryPath As String, Optional ByVal isNet As Boolean = False)
         Dim DestinationFilePath As String, FileOriName As String
         Dim FileZipTime As Date, FileOriTime As Date
-        Dim DirectoryInfoOld As IO.FileInfo
+        Dim DestFileInfo As IO.FileInfo
         Dim estensione As String
         Dim DaAggiornare As Boolean
         Dim Items As New Collection
@@ -849,8 +849,8 @@ ErrHandler:
                         Entry.Extract(DestinationDirectoryPath)
                     Next
                 Else
-                    DirectoryInfoOld = New FileInfo(DestinationFilePath)
-                    FileOriTime = DirectoryInfoOld.LastWriteTime
+                    DestFileInfo = New FileInfo(DestinationFilePath)
+                    FileOriTime = DestFileInfo.LastWriteTime
                     ' Both times are compared as text built from the same format. Equal text
                     ' leaves the file as it is and skips registration.
                     DaAggiornare = FileZipTime.ToString("yyyy/MM/dd HH:mm:ss") <> FileOriTime.ToString("yyyy/MM/dd HH:mm:ss")
@@ -863,12 +863,12 @@ ErrHandler:
                     If DaAggiornare Then
                         ' The old component is unregistered before it is overwritten so stale
                         ' registration does not point at replaced code.
-                        If IsActiveXComponent(DirectoryInfoOld.Name) Then
-                            UnregisterActiveXComponent(DirectoryInfoOld.FullName, DirectoryInfoOld.Extension.ToUpper = ".EXE")
+                        If IsActiveXComponent(DestFileInfo.Name) Then
+                            UnregisterActiveXComponent(DestFileInfo.FullName, DestFileInfo.Extension.ToUpper = ".EXE")
                         End If
                         ' Clears ReadOnly and Hidden so the overwriting extract can replace the
                         ' file.
-                        DirectoryInfoOld.Attributes = FileAttributes.Archive 'setta attributo che documenta che il file è stato modificato
+                        DestFileInfo.Attributes = FileAttributes.Archive 'setta attributo che documenta che il file è stato modificato
                         For Each Item In Items
                             ZipManager.Item(Item).Extract(DestinationDirectoryPath, ExtractExistingFileAction.OverwriteSilently)
                         Next
@@ -878,19 +878,19 @@ ErrHandler:
                 End If
         End Select
 
-        DirectoryInfoOld = New FileInfo(DestinationFilePath)
+        DestFileInfo = New FileInfo(DestinationFilePath)
 
         ' Registration runs after the extraction above, whether the file was new or overwritten.
         If IsActiveXComponent(FileOriName) Then
-            Call RegisterActiveXComponent(DestinationFilePath, DirectoryInfoOld.Extension.ToUpper = ".EXE")
+            Call RegisterActiveXComponent(DestinationFilePath, DestFileInfo.Extension.ToUpper = ".EXE")
             Exit Sub
         End If
         If GetFileExtension(FileOriName) = "VBL" Then
-            Call RegisterVBL(DirectoryInfoOld.FullName)
+            Call RegisterVBL(DestFileInfo.FullName)
             Exit Sub
         End If
 
-        DirectoryInfoOld = Nothing
+        DestFileInfo = Nothing
         Exit Sub
 
 ErrHandler:
@@ -1151,11 +1151,9 @@ ErrHandler:
         Dim RowsNumber As Short
         Dim EffectiveRowsNumber As Short
         Dim CurrentRow As DataRow
-        Dim NomeFile As String
+        Dim NomeModulo As String
         Dim CurrentRowCounter As Short
-        Dim PercentualBarra As Integer
 
-        PercentualBarra = 0
         RowsNumber = 0
         EffectiveRowsNumber = 0
         CurrentRowCounter = 0
@@ -1168,12 +1166,12 @@ ErrHandler:
             RowsNumber = RstScript.Rows.Count
             While CurrentRowCounter < RstScript.Rows.Count
                 CurrentRow = RstScript.Rows(CurrentRowCounter)
-                NomeFile = Trim(CurrentRow.Item("FW96_MODULO").ToString)
+                NomeModulo = Trim(CurrentRow.Item("FW96_MODULO").ToString)
                 ' Script path is ScriptDirectory[\RELEASE]\FW96_MODULO\FW96_NOMEFILE. For example,
                 ' with RELEASE "R1", module "CONT" and file "a.sql" it is
                 ' ScriptDirectory\R1\CONT\a.sql. An empty RELEASE gives
                 ' ScriptDirectory\CONT\a.sql.
-                If Not ExecuteSingleScript(Server, Database, Login, Password, ScriptDirectory & If(CurrentRow("RELEASE").ToString <> "", "\" & CurrentRow("RELEASE"), "") & "\" & NomeFile & "\" & CurrentRow("FW96_NOMEFILE").ToString, NomeFile, EnableLog) Then
+                If Not ExecuteSingleScript(Server, Database, Login, Password, ScriptDirectory & If(CurrentRow("RELEASE").ToString <> "", "\" & CurrentRow("RELEASE"), "") & "\" & NomeModulo & "\" & CurrentRow("FW96_NOMEFILE").ToString, NomeModulo, EnableLog) Then
                 Else
                     EffectiveRowsNumber = EffectiveRowsNumber + 1
                     CurrentRow("Eseguito") = "Si"
@@ -1304,7 +1302,6 @@ ErrHandler:
     Friend Function GetRstScriptDirectory(ByVal ModuloDir As DirectoryInfo, ByVal RstScript As DataTable) As DataTable
         Dim newRow As DataRow
         Dim NomeModulo As String
-        Dim NomeFile As String
         Dim CurrentFile As FileInfo
         'Leggo cartelle eco files
 
@@ -1314,7 +1311,6 @@ ErrHandler:
         For Each CurrentFile In ModuloDir.GetFiles().OrderBy(Function(f) f.Name, StringComparer.OrdinalIgnoreCase)
             ' Only .SQL files are read, in name order, as the numbered scripts expect.
             If UCase(GetFileExtension(CurrentFile.Name)) = "SQL" Then
-                NomeFile = Trim(CurrentFile.Name)
                 newRow = RstScript.NewRow
                 newRow("FW96_MODULO") = NomeModulo
                 newRow("FW96_NOMEFILE") = CurrentFile.Name
@@ -1333,7 +1329,7 @@ ErrHandler:
     ''' <summary>
     ''' Clears the form references through the write-only MainForm property.
     ''' </summary>
-    Private Sub Class_Terminate_Renamed()
+    Private Sub ReleaseForms()
         'Distrugge l'oggetto.
         On Error Resume Next
         MainForm = Nothing
@@ -1471,14 +1467,12 @@ ErrHandler:
         'Riporta la versione del database a quella del release GAMMA 7, in cui il numero
         'viene spostato dalla coda della chiave primaria alla testa
         Dim rstScript As SqlClient.SqlCommand
-        Dim rstScript2 As SqlClient.SqlCommand
         Dim strUpdate As String
         Dim rstRes As SqlClient.SqlDataReader
 
         On Error GoTo Errhandler
         'Apro connessioni
         rstScript = New SqlClient.SqlCommand
-        rstScript2 = New SqlClient.SqlCommand
 
         '99.08.31 - Controllo connessione attiva, in modo da accertarmi che la base dati
         '        - su cui lavoro sia il ditta di setup
@@ -1507,7 +1501,6 @@ ErrHandler:
         'FINE - ALTERAZIONE DELLA TABELLA DEGLI SCRIPT DA BUILD GAMMA5 A BUILD GAMMA7
 
         rstScript = Nothing
-        rstScript2 = Nothing
         MDLFW_CONNECTION.CloseConnection()
         Exit Sub
 Errhandler:
