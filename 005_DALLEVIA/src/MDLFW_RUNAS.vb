@@ -170,9 +170,7 @@ Module MDLFW_RUNAS
 
     End Function
     Public Function CurrentUser() As String
-        Dim wstr As String
-        wstr = (System.Windows.Forms.SystemInformation.UserName.ToString)
-        CurrentUser = Trim(wstr)
+        CurrentUser = Trim(System.Windows.Forms.SystemInformation.UserName)
     End Function
 
     Public Function fUserNTDomain() As String

@@ -3,11 +3,6 @@ Imports Microsoft.VisualBasic.FileIO
 Imports Microsoft.Win32
 Module MDL_REGUTILITY
 
-    Public info
-    Public g
-    Public allcharacters
-    Public molestate()
-
 
     Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As Integer) As Integer
     Declare Function RegCreateKey Lib "advapi32.dll" Alias "RegCreateKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByRef phkResult As Integer) As Integer
@@ -218,13 +213,13 @@ Module MDL_REGUTILITY
     Public Function GetMainKeyHandle(ByRef MainKeyName As String) As Integer
         Select Case MainKeyName
             Case "HKEY_CLASSES_ROOT"
-                GetMainKeyHandle = -2147483648
+                GetMainKeyHandle = MDL_SETUP.HKEY_CLASSES_ROOT
             Case "HKEY_CURRENT_USER"
-                GetMainKeyHandle = -2147483647
+                GetMainKeyHandle = MDL_SETUP.HKEY_CURRENT_USER
             Case "HKEY_LOCAL_MACHINE"
-                GetMainKeyHandle = -2147483646
+                GetMainKeyHandle = MDL_SETUP.HKEY_LOCAL_MACHINE
             Case "HKEY_USERS"
-                GetMainKeyHandle = -2147483645
+                GetMainKeyHandle = MDL_SETUP.HKEY_USERS
             Case "HKEY_PERFORMANCE_DATA"
                 GetMainKeyHandle = -2147483644
             Case "HKEY_CURRENT_CONFIG"

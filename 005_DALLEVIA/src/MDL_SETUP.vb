@@ -360,9 +360,9 @@ ErrHandler:
                 FreeLibrary(hLibModule)
                 ProcessCompletedSuccessFully = True
             Else
-                Dim sleepResponse As MsgBoxResult
-                sleepResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
-                If sleepResponse = MsgBoxResult.Retry Then
+                Dim userResponse As MsgBoxResult
+                userResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                If userResponse = MsgBoxResult.Retry Then
                     RetValue = GetExitCodeThread(hThread, RetValue)
                     TerminateThread(hThread, RetValue)
                     CloseHandle(hThread)
@@ -453,9 +453,9 @@ ErrHandler:
         Dim cmdLine As String = " /s " & FilePath
         RetValue = CreateProcess(FilePathAPI, cmdLine, 0, 0, 0, NORMAL_PRIORITY_CLASS, 0, 0, sinfo, pinfo)
         If RetValue = 0 Then
-            Dim sleepResponse As MsgBoxResult
-            sleepResponse = MsgBox("Non è possibile creare il processo per la registrazione del VBL " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
-            If sleepResponse = MsgBoxResult.Retry Then
+            Dim userResponse As MsgBoxResult
+            userResponse = MsgBox("Non è possibile creare il processo per la registrazione del VBL " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+            If userResponse = MsgBoxResult.Retry Then
                 ' Retry runs the whole routine again from the start, recursively; each refusal
                 ' ends the attempt and records the file as not registered.
                 RegisterVBL(FilePath)
@@ -474,9 +474,9 @@ ErrHandler:
                 CloseHandle(pinfo.hThread)
                 ProcessCompletedSuccessFully = True
             Else
-                Dim sleepResponse As MsgBoxResult
-                sleepResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
-                If sleepResponse = MsgBoxResult.Retry Then
+                Dim userResponse As MsgBoxResult
+                userResponse = MsgBox("Timeout nella registrazione.", MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                If userResponse = MsgBoxResult.Retry Then
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
                     TerminateProcess(pinfo.hProcess, RetValue)
                     CloseHandle(pinfo.hProcess)
@@ -561,13 +561,13 @@ ErrHandler:
         ' command line alone names the program.
         RetValue = CreateProcessA(0, FilePath & " " & sCmdLine, 0, 0, 1, NORMAL_PRIORITY_CLASS, 0, 0, sinfo, pinfo)
         If RetValue = 0 Then
-            Dim sleepResponse As MsgBoxResult
+            Dim userResponse As MsgBoxResult
             If RegUnreg Then
-                sleepResponse = MsgBox("Non è possibile creare il processo per la registrazione dell'EXE " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                userResponse = MsgBox("Non è possibile creare il processo per la registrazione dell'EXE " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
             Else
-                sleepResponse = MsgBox("Non è possibile creare il processo per la deregistrazione dell'EXE " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                userResponse = MsgBox("Non è possibile creare il processo per la deregistrazione dell'EXE " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
             End If
-            If sleepResponse = MsgBoxResult.Retry Then
+            If userResponse = MsgBoxResult.Retry Then
                 RegisterActiveXEXE(FilePath, RegUnreg)
             Else
                 ErroriInstallazione = True
@@ -583,13 +583,13 @@ ErrHandler:
                 CloseHandle(pinfo.hThread)
                 ProcessCompletedSuccessFully = True
             Else
-                Dim sleepResponse As MsgBoxResult
+                Dim userResponse As MsgBoxResult
                 If RegUnreg Then
-                    sleepResponse = MsgBox("Timeout nella registrazione del file " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                    userResponse = MsgBox("Timeout nella registrazione del file " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
                 Else
-                    sleepResponse = MsgBox("Timeout nella deregistrazione del file " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+                    userResponse = MsgBox("Timeout nella deregistrazione del file " & FilePath, MsgBoxStyle.RetryCancel + MsgBoxStyle.Critical, LabelMsgboxApplicazione)
                 End If
-                If sleepResponse = MsgBoxResult.Retry Then
+                If userResponse = MsgBoxResult.Retry Then
                     RetValue = GetExitCodeProcess(pinfo.hProcess, RetValue)
                     TerminateProcess(pinfo.hProcess, RetValue)
                     CloseHandle(pinfo.hProcess)
@@ -626,9 +626,7 @@ ErrHandler:
 
     Public Function ComputerName() As String
         On Error GoTo ErrHandler
-        Dim RetValue As String
-        RetValue = My.Computer.Name
-        Return RetValue
+        Return My.Computer.Name
 ErrHandler:
         ShowError(Err, "ComputerName")
     End Function
@@ -636,12 +634,12 @@ ErrHandler:
     Public Function CreatePath(ByRef Path) As System.IO.DirectoryInfo
         On Error GoTo ErrHandler
         Dim MarkPath
-        Dim Workout
+        Dim RemainingPath
         ' The loop ends only when the joined segments equal Path exactly. "C:\a\b" goes "C:",
         ' "C:\a", then "C:\a\b".
         Do
-            Workout = Mid(Path, Len(MarkPath) + 1)
-            MarkPath += GetFirstDir(Workout)
+            RemainingPath = Mid(Path, Len(MarkPath) + 1)
+            MarkPath += GetFirstDir(RemainingPath)
             If Not Directory.Exists(MarkPath) Then
                 CreatePath = Directory.CreateDirectory(MarkPath)
             Else
@@ -848,12 +846,9 @@ ErrHandler:
 
         On Error Resume Next
 
-        Dim szVal As String
         Dim sSQL As String
         Dim mCmd As SqlClient.SqlCommand
         Dim mRST As SqlClient.SqlDataReader
-
-        szVal = "00.00.00"
 
         sSQL = "SELECT FW95_VALORE FROM FW95_SETTINGS WHERE FW95_CODICE = 'Versione'"
 
@@ -863,8 +858,7 @@ ErrHandler:
         If mRST.Read() Then
             ' Appending "" turns a DBNull value into an empty string, so a NULL value returns ""
             ' rather than "00.00.00".
-            szVal = mRST("FW95_VALORE") & ""
-            ReadVersion = szVal
+            ReadVersion = mRST("FW95_VALORE") & ""
         Else
             ReadVersion = "00.00.00"
         End If
@@ -967,10 +961,9 @@ ErrHandler:
         KeyPath = "HKEY_LOCAL_MACHINE"
         KeyName = "HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Uninstall"
         iKeyId = CreateKeyPath(KeyPath, KeyName)
-        Dim vpctr As Integer
         ' RegDeleteKey removes only a key without subkeys; the entry written by
         ' RegisterApplication holds only values.
-        vpctr = RegDeleteKey(iKeyId, "SolraDex " & LabelApplicazione)
+        RegDeleteKey(iKeyId, "SolraDex " & LabelApplicazione)
         Exit Sub
 ErrHandler:
         KeyName = "UnregisterApplication"
@@ -1129,11 +1122,11 @@ ErrHandler:
     End Sub
 
     Public Sub CreateShellLink(ByVal strLinkPath As String, ByVal strGroupName As String, ByVal strLinkArguments As String, ByVal strLinkName As String, ByVal fPrivate As Boolean, ByRef sParent As String, Optional ByVal fLog As Boolean = True)
-        Dim l As New cShellLink
+        Dim ShellLink As New cShellLink
         ' The same .lnk name is written to the desktop shared by all users and to the shared
         ' programs menu.
-        Call l.CreateLink("", GetSpecialFolder(SHFolder.fldrCommonDeskTopDir) & "\" & strLinkName & ".lnk", strLinkPath, "", "", 0, 0, cShellLink.SHOW.Normal)
-        Call l.CreateLink("", GetSpecialFolder(SHFolder.fldrCommonPrograms) & "\" & strLinkName & ".lnk", strLinkPath, "", "", 0, 0, cShellLink.SHOW.Normal)
+        Call ShellLink.CreateLink("", GetSpecialFolder(SHFolder.fldrCommonDeskTopDir) & "\" & strLinkName & ".lnk", strLinkPath, "", "", 0, 0, cShellLink.SHOW.Normal)
+        Call ShellLink.CreateLink("", GetSpecialFolder(SHFolder.fldrCommonPrograms) & "\" & strLinkName & ".lnk", strLinkPath, "", "", 0, 0, cShellLink.SHOW.Normal)
     End Sub
 
     ''' <summary>
@@ -1199,21 +1192,21 @@ strUnQuoteString_Error:
     ''' </summary>
     Public Function GetDirectoryFileCount(ByRef TargetDirPath As String, ByRef Recursive As Boolean) As Int16
         On Error Resume Next
-        Dim DirectoryCounter As Int16
-        DirectoryCounter = 0
+        Dim FileCounter As Int16
+        FileCounter = 0
         Dim FileDirectory As IO.DirectoryInfo
         FileDirectory = New IO.DirectoryInfo(TargetDirPath)
         If FileDirectory Is Nothing Then
             Exit Function
         End If
         Dim d As IO.DirectoryInfo
-        DirectoryCounter = FileDirectory.GetFiles.Length
+        FileCounter = FileDirectory.GetFiles.Length
         If Recursive Then
             For Each d In FileDirectory.GetDirectories()
-                DirectoryCounter += GetDirectoryFileCount(d.FullName, True)
+                FileCounter += GetDirectoryFileCount(d.FullName, True)
             Next
         End If
-        GetDirectoryFileCount = DirectoryCounter
+        GetDirectoryFileCount = FileCounter
     End Function
 
     Public Function NVL(ByVal Valore, ByVal ValIfNull) As Object
@@ -1275,7 +1268,7 @@ ErrHandler:
         On Error GoTo ErrHandler
         Dim lpSecondKey As String
         Dim lpName As String
-        Dim lplpData As String
+        Dim lpData As String
         Dim KeyId As Integer
         Dim RetValue As Integer
         ' Windows runs a RunOnce value of the current user once at the next logon and then removes
@@ -1283,9 +1276,9 @@ ErrHandler:
         lpSecondKey = "Software\Microsoft\Windows\CurrentVersion\Runonce"
         ' This value name must match the one AnnullaRiavviaInstaller deletes.
         lpName = "Gamma Sprint Setup"
-        lplpData = My.Application.Info.DirectoryPath & "\Gamma Sprint Setup.exe -MSDE "
+        lpData = My.Application.Info.DirectoryPath & "\Gamma Sprint Setup.exe -MSDE "
         RetValue = RegCreateKey(HKEY_CURRENT_USER, lpSecondKey, KeyId)
-        RetValue = RegSetValueEx(KeyId, lpName, 0, 1, lplpData, Len(lplpData))
+        RetValue = RegSetValueEx(KeyId, lpName, 0, 1, lpData, Len(lpData))
         RetValue = RegCloseKey(KeyId)
         Exit Sub
 
@@ -1322,16 +1315,16 @@ ErrHandler:
         ' ---------------------------------------------------------------------
         Dim intTaskID As Integer
         Dim lRes As Integer
-        Dim lProcessId As Integer
+        Dim hProcess As Integer
         On Error GoTo ErrHandler
         intTaskID = Shell(ComandoShell, AppWinStyle.NormalFocus, False, -1)
         ' STANDARD_RIGHTS_ALL includes SYNCHRONIZE, which WaitForSingleObject needs on the handle.
-        lProcessId = OpenProcess(STANDARD_RIGHTS_ALL, False, intTaskID)
+        hProcess = OpenProcess(STANDARD_RIGHTS_ALL, False, intTaskID)
 
         Do
             ' Polling every 10 ms with DoEvents keeps the form responsive. It also lets the form
             ' handle clicks that start other work while this one waits.
-            lRes = WaitForSingleObject(lProcessId, 10)
+            lRes = WaitForSingleObject(hProcess, 10)
             Select Case lRes
                 Case WAIT_FAILED
                     Exit Do
@@ -1341,7 +1334,7 @@ ErrHandler:
                     Application.DoEvents()
             End Select
         Loop
-        CloseHandle(lProcessId)
+        CloseHandle(hProcess)
         Application.DoEvents()
         ' The value returned is the last wait status, not the exit code of the process: 0 when it
         ' ended, -1 when the wait failed.
@@ -1359,7 +1352,7 @@ ErrHandler:
             Dim Regsrv As New RegistrationServices
             ' SetCodeBase records the file location, so COM can load the assembly from where it
             ' was installed.
-            Dim reg As Boolean = Regsrv.RegisterAssembly(assembly, AssemblyRegistrationFlags.SetCodeBase)
+            Regsrv.RegisterAssembly(assembly, AssemblyRegistrationFlags.SetCodeBase)
 
             assembly = Nothing
             Regsrv = Nothing
