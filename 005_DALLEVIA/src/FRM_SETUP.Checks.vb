@@ -57,11 +57,9 @@ Partial Class FRM_SETUP
         Dim PosUltimoSlash As Short
         Dim SecondoUltimoSlash As Short
         Dim NomeDirInstallazione As String
-        Dim Path_directories() As String
         PosUltimoSlash = InStrRev(Txt_DirLocale.Text, "\")
         SecondoUltimoSlash = InStrRev(Txt_DirLocale.Text, "\", PosUltimoSlash - 1)
         NomeDirInstallazione = Microsoft.VisualBasic.Right(Txt_DirLocale.Text, Len(Txt_DirLocale.Text) - SecondoUltimoSlash)
-        Path_directories = Split(NomeDirInstallazione, "\")
         ' True only when the extracted tail equals this string ignoring case; any runtime error
         ' also returns False.
         If UCase("SolraDex Software\" + LabelApplicazione) <> UCase(NomeDirInstallazione) Then
@@ -429,7 +427,7 @@ ErrorHandler:
 
     Private Function VerificaRuntime() As Boolean
         Dim hasMissingPrograms As Boolean = False
-        Dim thisProgramIsMissing As Boolean = False
+        Dim thisProgramIsInstalled As Boolean = False
 
         tsExeNames = New List(Of String)
         Try
@@ -443,26 +441,26 @@ ErrorHandler:
 
                 ' Open the parent uninstall key
                 Using ParentKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(UninstallKey)
-                    For Each exePath As String In tsExeNames
-                        thisProgramIsMissing = False
+                    For Each programName As String In tsExeNames
+                        thisProgramIsInstalled = False
                         ' Get names of all the programs directly under the uninstall key
                         For Each SubKey In ParentKey.GetSubKeyNames()
                             Using ProgramKey As Microsoft.Win32.RegistryKey = ParentKey.OpenSubKey(SubKey)
-                                ' thisProgramIsMissing becomes True when a DisplayName matches,
+                                ' thisProgramIsInstalled becomes True when a DisplayName matches,
                                 ' ignoring case. The outer loop stops at the first listed name
                                 ' found.
-                                If exePath.ToUpper = (ProgramKey.GetValue("DisplayName") & "").ToUpper Then
-                                    thisProgramIsMissing = True
+                                If programName.ToUpper = (ProgramKey.GetValue("DisplayName") & "").ToUpper Then
+                                    thisProgramIsInstalled = True
                                     Exit For
                                 End If
                             End Using
                         Next SubKey
-                        If thisProgramIsMissing Then Exit For
+                        If thisProgramIsInstalled Then Exit For
                     Next
 
                     ' The message is added only when none of the listed names was found; an empty
                     ' list always adds it.
-                    If thisProgramIsMissing = False Then
+                    If thisProgramIsInstalled = False Then
                         hasMissingPrograms = True
                         List5Sistema.Items.Add(New ListViewItem("- SolraDex Runtime non risulta installato"))
                     End If

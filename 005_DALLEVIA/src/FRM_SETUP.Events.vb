@@ -112,7 +112,7 @@ Partial Class FRM_SETUP
 
     Private Sub Cmd_AllineaDB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Cmd_AllineaDB.Click
 
-        On Error GoTo CmdConverti_ClickErr
+        On Error GoTo Cmd_AllineaDB_ClickErr
 
         Dim DatabaseTarget As String
         Dim DatabaseVersione As String
@@ -203,7 +203,7 @@ Partial Class FRM_SETUP
         EnableButtons()
         Exit Sub
 
-CmdConverti_ClickErr:
+Cmd_AllineaDB_ClickErr:
         ShowError(Err, "Cmd_AllineaDB_Click")
         SetLbl_Commento("Allineare i database che necessitano di aggiornamento.")
         Me.Cursor = Cursors.Default
@@ -230,7 +230,7 @@ CmdConverti_ClickErr:
     End Sub
 
     Private Sub Cmd_SfogliaClient_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Cmd_SfogliaClient.Click
-        On Error GoTo CmdConverti_ClickErr
+        On Error GoTo Cmd_SfogliaClient_ClickErr
 
         Dim DirectoryName As String
 
@@ -245,12 +245,12 @@ CmdConverti_ClickErr:
 
         Exit Sub
 
-CmdConverti_ClickErr:
+Cmd_SfogliaClient_ClickErr:
         ShowError(Err, "Cmd_SfogliaClient_Click")
     End Sub
 
     Private Sub Cmd_SfogliaScript_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Cmd_SfogliaScript.Click
-        On Error GoTo CmdConverti_ClickErr
+        On Error GoTo Cmd_SfogliaScript_ClickErr
 
         Dim DirectoryName As String
 
@@ -263,7 +263,7 @@ CmdConverti_ClickErr:
 
         Exit Sub
 
-CmdConverti_ClickErr:
+Cmd_SfogliaScript_ClickErr:
         ShowError(Err, "Cmd_SfogliaScript_Click")
     End Sub
 

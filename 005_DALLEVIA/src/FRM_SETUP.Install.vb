@@ -11,7 +11,7 @@ Partial Friend Class FRM_SETUP
 	Private Sub Install(ByRef Moduli() As Modulo)
         Dim listaFilePendingOverwrite As New List(Of String)
 
-        On Error GoTo L1
+        On Error GoTo InstallErr
         Engine.StopExecution = False
         Bar_Progress.Visible = True
         SovrascriviTutti = False
@@ -29,7 +29,7 @@ Partial Friend Class FRM_SETUP
         Dim fsoStream As System.IO.FileStream
         ' Marker file created before any module is touched. It is deleted on normal completion and
         ' in the error handler, so if it is still on disk the last install was interrupted. The
-        ' FRAMEWORK\EXE folder must already exist, or File.Create raises and control jumps to L1
+        ' FRAMEWORK\EXE folder must already exist, or File.Create raises and control jumps to InstallErr
         ' before any upgrade.
         fsoStream = System.IO.File.Create(DestinationDirectory & "\FRAMEWORK\EXE\setupincorso")
         fsoStream.Close()
@@ -50,7 +50,7 @@ Partial Friend Class FRM_SETUP
                     ' The item name, minus its first character, is converted to a number, and 1 is
                     ' subtracted to index the zero-based Moduli array. An item named with one
                     ' leading character and then "3" maps to Moduli(2). A non-numeric remainder
-                    ' raises and jumps to L1.
+                    ' raises and jumps to InstallErr.
                     Lbl_InCorso.Text = "Aggiornamento " & Moduli(Mid(vItem.Name, 2) - 1).Label & " in corso ..."
                     Application.DoEvents()
                     Engine.UpgradeModulo(strCurDir, Moduli(Mid(vItem.Name, 2) - 1).Cartella1)
@@ -77,11 +77,9 @@ Partial Friend Class FRM_SETUP
             Next
         Next
 
-        On Error GoTo L0
-L0:
-        ' The handler points back to L1, so font and report extension failures also remove the
-        ' marker file.
-        On Error GoTo L1
+        ' Font and report extension failures go to InstallErr too, so they also remove the marker
+        ' file.
+        On Error GoTo InstallErr
         Bar_Progress.Value = 0
         LBL_ModuloCorrente.Text = "Installazione Fonts in corso..."
         Lbl_InCorso.Text = "Installazione Fonts in corso..."
@@ -124,7 +122,7 @@ L0:
         End If
         Exit Sub
 
-L1:
+InstallErr:
         If IO.File.Exists(DestinationDirectory & "\FRAMEWORK\EXE\setupincorso") Then
             IO.File.Delete(DestinationDirectory & "\FRAMEWORK\EXE\setupincorso")
         End If
@@ -147,13 +145,9 @@ L1:
 		LBL_ModuloCorrente.Visible = True
 		Bar_Progress.Visible = True
 		Me.Cursor = Cursors.AppStarting
-        On Error GoTo errore
-        Engine.StopExecution = False
         Bar_Progress.Value = 0
-        Bar_Progress.Visible = True
         SovrascriviTutti = False
         NonSovrascrivereNulla = False
-        Me.Cursor = Cursors.AppStarting
         Lbl_InCorso.Text = "Eliminazione moduli in corso..."
         Dim vItem As ListViewItem
         Dim ItmIndex As Short
@@ -189,7 +183,7 @@ errore:
 
 #Region "Gestione Pannelli"
 	''' <summary>
-	''' Shows the shell folder dialog through the ANSI API. Flag 1 limits the choice to file-system
+	''' Shows the shell folder dialog through the ANSI API. BIF_RETURNONLYFSDIRS limits the choice to file-system
 	''' folders. Returns "" when the user cancels or no path is resolved. If an error occurs, a
 	''' message is shown and the function returns Nothing.
 	''' </summary>
@@ -201,7 +195,7 @@ errore:
         On Error GoTo errore
         bInfo.hOwner = hwnd
         bInfo.lpszTitle = DialogTitle
-        bInfo.ulFlags = 1             'Directory Only
+        bInfo.ulFlags = BIF_RETURNONLYFSDIRS
         bInfo.pszDisplayName = "Directory"
         pidl = SHBrowseForFolder(bInfo)
         ' The API writes a null-terminated path into this preallocated buffer. Only the text
@@ -293,7 +287,6 @@ errore:
                 PannelloCorrente = tsEnumPannelli.tsBenvenuto
                 Cmd_Indietro.Visible = False
                 Cmd_Avanti.Visible = False
-                Cmd_Indietro.Visible = False
                 Cmd_Fine.Text = "Esci"
 
             Case tsEnumPannelli.tsScegliLocale
@@ -322,7 +315,7 @@ errore:
                     SetLbl_Commento("Indicare il percorso della cartella '" & LabelApplicazione & "' sulla macchina locale. In questa directory saranno allocate le librerie di " & LabelApplicazione & ".")
                 End If
                 Cmd_Avanti.Focus()
-                ' Called directly because assigning unchanged text at 304 does not raise
+                ' Called directly because assigning unchanged text just above does not raise
                 ' TextChanged, and the space labels must be refreshed every time the panel opens.
                 Txt_DirLocale_TextChanged(Txt_DirLocale, New System.EventArgs())
 

@@ -489,16 +489,16 @@ Err:
         MDL_SETUP.SourceDirectories.Clear()
         If BuildDirectories.Length > 0 Then
             Array.Sort(BuildDirectories)
-            Dim LastEl() As String
+            Dim PathParts() As String
             For Each CartellaBuild As String In BuildDirectories
-                LastEl = CartellaBuild.Split(Path.DirectorySeparatorChar)
+                PathParts = CartellaBuild.Split(Path.DirectorySeparatorChar)
                 ' Names are compared as text, case-insensitively under Option Compare Text, so
                 ' builds order correctly only with the same digit count: "build 0000000123" <=
                 ' "build 0000000200". Folders are visited in ascending order; each one up to the
                 ' installed build is added to SourceDirectories, and the first newer one ends the
                 ' loop.
-                If LastEl(LastEl.Length - 1).ToLower <= "build " & buildNumberInst Then
-                    UltimaBuild = LastEl(LastEl.Length - 1).ToLower
+                If PathParts(PathParts.Length - 1).ToLower <= "build " & buildNumberInst Then
+                    UltimaBuild = PathParts(PathParts.Length - 1).ToLower
                     MDL_SETUP.SourceBuild = UltimaBuild
                     MDL_SETUP.SourceDirectories.Add(strCurrentInstLocation & "\" & MDL_SETUP.SourceBuild & "\SolraDex Software\" & MDL_SETUP.LabelApplicazione)
                 Else
